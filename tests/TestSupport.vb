@@ -12,6 +12,34 @@ Public Module TestSupport
         Return folder
     End Function
 
+    ' A file of the repository, found from the test's output folder upwards.
+    Public Function RepoFile(ByVal relativePath As String) As String
+        Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
+        While Not File.Exists(Path.Combine(folder, relativePath))
+            folder = Path.GetDirectoryName(folder.TrimEnd(Path.DirectorySeparatorChar))
+        End While
+        Return Path.Combine(folder, relativePath)
+    End Function
+
+    ' A new office database made from db/schema.sql; returns its OLE DB connection string.
+    Public Function NewDatabase() As String
+        Dim file As String = Path.Combine(NewFolder(), "office.db")
+        Using connection As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & file)
+            connection.Open()
+            Using command As New Mono.Data.Sqlite.SqliteCommand(IO.File.ReadAllText(RepoFile("db/schema.sql")), connection)
+                command.ExecuteNonQuery()
+            End Using
+        End Using
+        Return "Provider=SAOLEDB.11;UID=dba;Pwd=sql;ENG=office;DBF=" & file
+    End Function
+
+    ' A copy of the sample company file of the accounting-host stand-in.
+    Public Function NewCompanyFile() As String
+        Dim file As String = Path.Combine(NewFolder(), "company.qbw")
+        IO.File.Copy(RepoFile("stubs/QBFC5Lib/sample.qbw"), file)
+        Return file
+    End Function
+
     Public Function FreePort() As Integer
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
