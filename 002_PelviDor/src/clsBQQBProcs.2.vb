@@ -176,6 +176,8 @@ Partial Public Class clsBQQBProcs
                                                         If irQBId.MiddleName IsNot Nothing Then .Item("QBMiddleName") = irQBId.MiddleName.GetValue
                                                         If irQBId.LastName IsNot Nothing Then .Item("QBLastName") = irQBId.LastName.GetValue
                                                         .Item("QBLinkID") = irQBId.ListID.GetValue
+                                                        .Item("isActive") = dtBQData.Rows(lngBQControl).Item("isActive")
+                                                        .Item("isQBActive") = irQBId.IsActive.GetValue
                                                     End With
                                                     mdlDecl.LinkedTables.Employee.Rows.Add(rowDWToAddToGrid)
                                                     blnReturnValue = True
@@ -557,6 +559,8 @@ Partial Public Class clsBQQBProcs
                                                             If crQBId.LastName IsNot Nothing Then .Item("QBLastName") = crQBId.LastName.GetValue
                                                             If crQBId.FullName IsNot Nothing Then .Item("QBCustomerName") = crQBId.FullName.GetValue
                                                             .Item("QBLinkID") = crQBId.ListID.GetValue
+                                                            .Item("isActive") = dtBQData.Rows(lngBQControl).Item("isActive")
+                                                            .Item("IsQBActive") = crQBId.IsActive.GetValue
                                                             If crQBId.Sublevel.GetValue > 1 Then
                                                                 .Item("QBParentProject") = crQBId.FullName.GetValue
                                                             End If
@@ -898,6 +902,8 @@ Partial Public Class clsBQQBProcs
                                                         .Item("Description") = dtBQData.Rows(lngBQControl).Item("ActivityDescription")
                                                         If ireQBId.Name IsNot Nothing Then .Item("QBName") = ireQBId.Name.GetValue
                                                         .Item("QBLinkID") = ireQBId.ListID.GetValue
+                                                        .Item("isActive") = dtBQData.Rows(lngBQControl).Item("isActive")
+                                                        .Item("isQBActive") = ireQBId.IsActive.GetValue
                                                     End With
                                                     mdlDecl.LinkedTables.Activity.Rows.Add(rowDWToAddToGrid)
                                                     blnReturnValue = True
@@ -1023,6 +1029,7 @@ Partial Public Class clsBQQBProcs
                                                     clsProcs.funExecuteQuery(strBQSQL)
                                                     rowDWToAddToGrid = mdlDecl.LinkedTables.Expense.NewRow
                                                     With rowDWToAddToGrid
+                                                        .Item("Account_Code_ID") = dtBQData.Rows(lngBQControl).Item("Account_Code_ID")
                                                         .Item("ExpenseID") = dtBQData.Rows(lngBQControl).Item("ExpID")
                                                         .Item("Description") = dtBQData.Rows(lngBQControl).Item("ExpDescription")
                                                         If ioreQBId.Name IsNot Nothing Then .Item("QBName") = ioreQBId.Name.GetValue
@@ -1534,9 +1541,9 @@ Partial Public Class clsBQQBProcs
                                                                             .Item("QBClientName") = ireQBId.CustomerRef.FullName.GetValue
                                                                         End If
                                                                     End If
-                                                                    ' The linked row carries the applied invoice's
-                                                                    ' TxnID, not the payment's own TxnID.
-                                                                    .Item("QBLinkID") = ireQBId.AppliedToTxnRetList.GetAt(invtxn).TxnID.GetValue
+                                                                    ' The linked row carries the payment's own TxnID,
+                                                                    ' which the unmatched pass below looks for.
+                                                                    .Item("QBLinkID") = ireQBId.TxnID.GetValue
                                                                 End With
                                                                 mdlDecl.LinkedTables.Payment.Rows.Add(rowDWToAddToGrid)
                                                                 blnReturnValue = True
@@ -1664,7 +1671,7 @@ Partial Public Class clsBQQBProcs
                                                                 End If
                                                             End If
                                                             .Item("QBLinkID") = ireQBId.TxnID.GetValue
-                                                            .Item("IsFromRetainer") = True
+                                                            .Item("IsFromRetainer") = dtBQData.Rows(lngBQControl).Item("FromRetainer")
                                                         End With
                                                         mdlDecl.LinkedTables.Payment.Rows.Add(rowDWToAddToGrid)
                                                         blnReturnValue = True

@@ -1,4 +1,4 @@
-Imports Interop.QBFC5Lib
+Imports QBFC5Lib
 Imports Infragistics.Win.UltraWinGrid
 
 

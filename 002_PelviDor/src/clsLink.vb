@@ -114,6 +114,7 @@ Public Class clsLink
 
         ' Now start the app
         frmMainQBLink.DefInstance.ShowDialog()
+        Return True
 
     End Function
 

@@ -313,8 +313,8 @@ Friend Class clsProcs
     End Sub
 
     ''' <summary>
-    ''' Row height drives the sizing. With fewer than 7 rows the grid shrinks to rows * 14 + 40, so
-    ''' 3 rows gives 82 pixels. With 7 or more rows it keeps its current height.
+    ''' Row height drives the sizing when blnDoResize is set. With fewer than 7 rows the grid shrinks
+    ''' to rows * 14 + 40, so 3 rows gives 82 pixels. With 7 or more rows it keeps its current height.
     ''' </summary>
     Friend Shared Sub subSetColorScheme(ByVal sender As Infragistics.Win.UltraWinGrid.UltraGrid, ByVal blnMultiSelect As Boolean, Optional ByVal blnAutoFitColumns As Boolean = False, Optional ByVal blnDoResize As Boolean = False)
         sender.FlatMode = False
@@ -356,7 +356,7 @@ Friend Class clsProcs
         End With
 
         With sender
-            If .Rows.Count < 7 Then
+            If blnDoResize AndAlso .Rows.Count < 7 Then
                 sender.Height = (.Rows.Count) * 14 + 40
             End If
         End With

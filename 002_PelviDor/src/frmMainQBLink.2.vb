@@ -38,13 +38,6 @@ Partial Friend Class frmMainQBLink
 
     Private Sub subInitializeForm()
         TB.ToolbarSettings.CaptionPlacement = TextPlacement.BelowImage
-        ' State "2" is what frmMain_Closed writes for a maximized window. Any other value restores
-        ' the saved bounds, which default to 0, 0, 750 by 550 on first run.
-        If clsProcs.funGetRegValue("AO2015", Name, "State", "0") <> "2" Then
-            SetBounds(CInt(clsProcs.funGetRegValue("AO2015", Name, "Left", "0")), CInt(clsProcs.funGetRegValue("AO2015", Name, "Top", "0")), CInt(clsProcs.funGetRegValue("AO2015", Name, "Width", "750")), CInt(clsProcs.funGetRegValue("AO2015", Name, "height", "550")))
-        Else
-            WindowState = FormWindowState.Maximized
-        End If
         System.Windows.Forms.Application.DoEvents()
 
         ' Only "Bottom" is acted on. Any other stored value leaves the designer's docking in
@@ -52,6 +45,7 @@ Partial Friend Class frmMainQBLink
         If clsProcs.funGetRegValue("AO2015", Name, "DockedPosition", "Top") = "Bottom" Then TB.Toolbars(0).DockedPosition = DockedPosition.Bottom
         ' AutoFit defaults to checked when no setting has been saved.
         CType(TB.Tools.Item("kAutoFit"), StateButtonTool).Checked = CBool(clsProcs.funGetRegValue("AO2015", Name, "kAutoFit", CStr(True)))
+        subAutoFitColumns()
 
         clsProcs.subSetTabs(tcLinkUnLink)
         subSetGridLayout()
@@ -66,6 +60,16 @@ Partial Friend Class frmMainQBLink
     End Sub
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        ' Restored here, after the form has scaled itself to its font (before Load), so that the saved
+        ' bounds are not scaled again on every start.
+        ' State "2" is what frmMain_Closed writes for a maximized window. Any other value restores
+        ' the saved bounds, which default to 0, 0, 750 by 550 on first run.
+        If clsProcs.funGetRegValue("AO2015", Name, "State", "0") <> "2" Then
+            SetBounds(CInt(clsProcs.funGetRegValue("AO2015", Name, "Left", "0")), CInt(clsProcs.funGetRegValue("AO2015", Name, "Top", "0")), CInt(clsProcs.funGetRegValue("AO2015", Name, "Width", "750")), CInt(clsProcs.funGetRegValue("AO2015", Name, "height", "550")))
+        Else
+            WindowState = FormWindowState.Maximized
+        End If
 
         ulblQBFile.Text = QBVars.QB.SessionManager.GetCurrentCompanyFileName
         ulblBQFile.Text = mdlDecl.[Global].Database
@@ -268,7 +272,8 @@ Partial Friend Class frmMainQBLink
 
         clsBQQBProcs.funGetData(dmSelected, grdLinked, grdBQUnLinked, grdQuickBooksUnLinked)
 
-        If gbMatch.Visible Then
+        ' Visible also reads False while the group's tab is not shown; the saved states apply then too.
+        If gbMatch.Visible OrElse Not gbMatch.Parent.Visible Then
             ' Checkbox states are stored per module, keyed by the combo text. An empty stored
             ' value counts as unchecked.
             If clsProcs.funGetDbValue(CType(TB.Tools.Item("kData"), UltraWinToolbars.ComboBoxTool).Text.Trim, "chkAOMActive_ACTIVE", "", CStr(False)) <> String.Empty Then
@@ -280,7 +285,7 @@ Partial Friend Class frmMainQBLink
             chkAOMActive_CheckedChanged(chkAOMActive, Nothing)
         End If
 
-        If gbAOAUnmatch.Visible Then
+        If gbAOAUnmatch.Visible OrElse Not gbAOAUnmatch.Parent.Visible Then
             If clsProcs.funGetDbValue(CType(TB.Tools.Item("kData"), UltraWinToolbars.ComboBoxTool).Text.Trim, "chkAOUMActive_ACTIVE", "", CStr(False)) <> String.Empty Then
                 blnValue = CBool(clsProcs.funGetDbValue(CType(TB.Tools.Item("kData"), UltraWinToolbars.ComboBoxTool).Text.Trim, "chkAOUMActive_ACTIVE", "", CStr(False)))
             Else
