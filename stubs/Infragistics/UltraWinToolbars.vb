@@ -482,7 +482,10 @@ Namespace Infragistics.Win.UltraWinToolbars
 
         Friend Overrides Sub AddTo(ByVal items As ToolStripItemCollection, ByVal inst As InstanceProps, ByVal inMenu As Boolean)
             Dim found() As Control = mManager.DockWithinContainer.Controls.Find(ControlName, True)
-            If found.Length > 0 Then Keep(items, New ToolStripControlHost(found(0)))
+            If found.Length = 0 Then Return
+            ' Mono paints a transparent hosted control with the strip's items behind it.
+            If found(0).BackColor = Drawing.Color.Transparent Then found(0).BackColor = Drawing.SystemColors.Control
+            Keep(items, New ToolStripControlHost(found(0)))
         End Sub
     End Class
 
