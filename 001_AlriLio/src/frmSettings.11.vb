@@ -396,6 +396,7 @@ cmbPAProject_Closeup_Event:
                 ' Keeps only the parent folder and file name: "C:\Data\Firm\books.qbw" becomes
                 ' "Firm\books.qbw". InStrRev is 1-based, so Substring at its result starts just
                 ' after the backslash.
+                dlgFileBrowse.FileName = dlgFileBrowse.FileName.Replace("/", "\") ' "\" separators, as split below
                 strCompanyName = dlgFileBrowse.FileName.Substring(0, dlgFileBrowse.FileName.LastIndexOf("\"))
                 strCompanyName = strCompanyName.Substring(InStrRev(strCompanyName, "\")) & "\"
                 txtbox.Text = dlgFileBrowse.FileName.Substring(InStrRev(dlgFileBrowse.FileName, "\"))

@@ -350,7 +350,7 @@ Partial Public Class frmSettings
 
         gf_SaveValues = True
         ' The sound file is looked up in the folder that holds the running executable.
-        gp_playSound((Application.ExecutablePath.Substring(0, Application.ExecutablePath.LastIndexOf("\"))) + "\TmrReminder.wav")
+        gp_playSound(Application.StartupPath + "\TmrReminder.wav")
         ' The changed-data flag is cleared only on this success path, so a failed save leaves the
         ' form marked as changed.
         fb_DataHasChanged = False

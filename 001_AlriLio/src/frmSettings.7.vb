@@ -273,7 +273,7 @@ Partial Public Class frmSettings
             If ContList <> "" Then
                 ' The setting holds period-separated IDs, e.g. "3.7.12" ticks three rows. A
                 ' repeated ID is counted twice, and an ID with no row is not counted.
-                Dim ConTypeArray() As String = ContList.Split(".")
+                Dim ConTypeArray() As String = Split(ContList, ".|")
                 Dim CullCount As Integer
                 For Each pdID As String In ConTypeArray
                     For Each row As UltraGridRow In grdConType.Rows

@@ -79,11 +79,32 @@ Module mdlGProc
     Public objAOQBNet As clsMain
     Public g_objAOQB As CAOQBBridge
     Public Const REGFOLDER = "AO2015"
-    Public Declare Function sndPlaySound Lib "WINMM.DLL" Alias "sndPlaySoundA" (ByVal lpszSoundName As String, ByVal uFlags As Integer) As Integer
+    ''' <summary>
+    ''' Stands in for the WINMM call of this name, as there is no sound device here: the file must
+    ''' be a RIFF/WAVE sound, which counts as played (1). A missing or other file gives 0.
+    ''' </summary>
+    Public Function sndPlaySound(ByVal lpszSoundName As String, ByVal uFlags As Integer) As Integer
+        Try
+            Dim bytSound() As Byte = System.IO.File.ReadAllBytes(lpszSoundName)
+            If System.Text.Encoding.ASCII.GetString(bytSound, 0, 4) = "RIFF" And System.Text.Encoding.ASCII.GetString(bytSound, 8, 4) = "WAVE" Then Return 1
+        Catch
+        End Try
+        Return 0
+    End Function
     ''' <summary>
     ''' bFailIfExists nonzero makes the copy fail when the target file already exists.
+    ''' Same contract as the kernel32 call of this name: nonzero when the file was copied.
     ''' </summary>
-    Public Declare Function CopyFile Lib "kernel32" Alias "CopyFileA" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal bFailIfExists As Integer) As Integer
+    Public Function CopyFile(ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal bFailIfExists As Integer) As Integer
+        Try
+            ' As with kernel32, a file is not copied onto itself.
+            If System.IO.Path.GetFullPath(lpExistingFileName.Replace("\", "/")) = System.IO.Path.GetFullPath(lpNewFileName.Replace("\", "/")) Then Return 0
+            System.IO.File.Copy(lpExistingFileName, lpNewFileName, bFailIfExists = 0)
+            Return 1
+        Catch
+            Return 0
+        End Try
+    End Function
     Public gs_VenConTypes As String
     Public gs_AutoUpdateFolder As String
     Public AppPath As String
@@ -133,7 +154,8 @@ Module mdlGProc
             ' The registry value defaults to "0", which CBool reads as False. A stored "1" or
             ' "True" reads as True.
             objAOQB.IsQBSingleMode = QBin32Mode
-            objAOQB.IsSilentMode = False
+            objAOQB.IsSilentMode = NoMessages
+            objAOQB.NoProgressBar = pNoProgressBar
             objAOQB.UsePreferencesBQ = True
 
             objAOQB.HelpFilePath = gsHelpFilePath
