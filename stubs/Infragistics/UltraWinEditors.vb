@@ -70,6 +70,8 @@ Namespace Infragistics.Win.UltraWinEditors
             If button.Control Is Nothing Then Return
             If button.mDropDown Is Nothing Then
                 button.Control.Visible = True
+                ' Mono's host leaves the control where it stood on the form, outside the drop-down.
+                button.Control.Location = Point.Empty
                 Dim host As New ToolStripControlHost(button.Control) With {.AutoSize = False, .Size = button.Control.Size, .Margin = Padding.Empty}
                 button.mDropDown = New ToolStripDropDown With {.Padding = Padding.Empty}
                 button.mDropDown.Items.Add(host)

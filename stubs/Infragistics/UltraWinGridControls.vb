@@ -41,6 +41,7 @@ Namespace Infragistics.Win.UltraWinGrid
             AddHandler mView.CurrentCellChanged, AddressOf View_CurrentCellChanged
             AddHandler mView.CellValueChanged, AddressOf View_CellValueChanged
             AddHandler mView.CurrentCellDirtyStateChanged, AddressOf View_CurrentCellDirtyStateChanged
+            AddHandler mView.CellContentClick, AddressOf View_CellContentClick
             AddHandler mView.CellPainting, AddressOf View_CellPainting
             AddHandler mView.DataError, Sub(s, e) e.ThrowException = False
             AddHandler mView.Sorted, Sub(s, e) mVisible = Nothing
@@ -207,6 +208,8 @@ Namespace Infragistics.Win.UltraWinGrid
             mView.RowHeadersVisible = EffectiveOverride(Function(o) o.RowSelectors) <> DefaultableBoolean.False
             mView.ColumnHeadersVisible = band.ColHeadersVisible
             mView.AutoSizeColumnsMode = If(DisplayLayout.AutoFitStyle = AutoFitStyle.ResizeAllColumns, DataGridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.None)
+            ' Mono fills the width only when the view is laid out or resized, not when Fill is set.
+            If mView.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill Then mView.PerformLayout()
         End Sub
 
         Friend Overrides Function IsRowSelected(ByVal row As UltraGridRow) As Boolean
@@ -280,6 +283,11 @@ Namespace Infragistics.Win.UltraWinGrid
         Private Sub View_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As EventArgs)
             ' A ticked check box is written at once, not when the cell is left.
             If TypeOf mView.CurrentCell Is DataGridViewCheckBoxCell AndAlso mView.IsCurrentCellDirty Then mView.CommitEdit(DataGridViewDataErrorContexts.Commit)
+        End Sub
+
+        ''' <summary>Mono toggles a check box cell without marking it dirty, so the tick is written here.</summary>
+        Private Sub View_CellContentClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+            If e.RowIndex >= 0 AndAlso TypeOf mView.CurrentCell Is DataGridViewCheckBoxCell Then mView.CommitEdit(DataGridViewDataErrorContexts.Commit)
         End Sub
 
         Private Sub View_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
