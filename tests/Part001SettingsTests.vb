@@ -517,9 +517,9 @@ Public Class Part001SettingsTests
                                          Descendants(dialog).OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
                                      End Sub))
             screen.Settle()
-            Assert.Equal("Firm\books.qbw", screen.Text("txtQBDB"))
+            Assert.Equal(Path.Combine(folder, "books.qbw"), screen.Text("txtQBDB"))
             screen.Save()
-            Assert.Equal("Firm\books.qbw", Setting("GENERAL_QBDBPath"))
+            Assert.Equal(Path.Combine(folder, "books.qbw"), Setting("GENERAL_QBDBPath"))
             screen.Act(Sub() screen.Window.SetBounds(40, 30, 900, 700))
         Finally
             screen.Close()

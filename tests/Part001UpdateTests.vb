@@ -90,6 +90,7 @@ Public Class Part001UpdateTests
                   Sub() AlriLio.mdlMain.gp_GetUpdates(True))
         Assert.Equal(2, seen.Count)
         Assert.Contains("Upgrade Version available = 1.0.9", seen(0))
+        Assert.Contains("Your Current Version is", seen(0))
         Assert.Equal(update, File.ReadAllBytes(Path.Combine(programFolder, "AOQBUpdate.exe")))
         Assert.True(File.Exists(Path.Combine(programFolder, "AOQB2015Updates.txt")))
     End Sub

@@ -143,6 +143,16 @@ INSERT INTO transaction_table (trans_id, transaction_date, amount, contact_id, p
         Grid(name).Rows.First(Function(r) r.Cells(key).Text = text).Selected = True
     End Sub
 
+    ' A user's click on a row of a grid (the mouse down and up on its first cell shown).
+    Private Sub ClickRow(ByVal name As String, ByVal key As String, ByVal text As String)
+        Dim view As DataGridView = Grid(name).Controls.OfType(Of DataGridView)().Single()
+        Dim cell As Drawing.Rectangle = view.GetCellDisplayRectangle(view.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Visible).Index, Grid(name).Rows.First(Function(r) r.Cells(key).Text = text).Index, False)
+        Dim args As New MouseEventArgs(MouseButtons.Left, 1, cell.X + 2, cell.Y + 2, 0)
+        For Each handler As String In {"OnMouseDown", "OnMouseUp"}
+            GetType(DataGridView).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(view, {args})
+        Next
+    End Sub
+
     ' A user's click on a check box (toggles it and raises Click).
     Private Sub ClickCheckBox(ByVal name As String)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Find(Of CheckBox)(name), {EventArgs.Empty})
@@ -184,6 +194,7 @@ INSERT INTO transaction_table (trans_id, transaction_date, amount, contact_id, p
 
     <Fact>
     Public Sub AutoMatchLinksAgreeingRecordsInTheDatabase()
+        Sql("INSERT INTO pref_job_codes (pref_job_code_id, description, active_flag) VALUES ('j4', 'Design', 1)")
         ' module, the office row's link column, the host record it agrees with
         Dim expected(,) As String = {
             {"Employees", "SELECT QBLinkID FROM user_table WHERE user_id = 'u2'", "80000021-1104537600"},
@@ -202,6 +213,8 @@ INSERT INTO transaction_table (trans_id, transaction_date, amount, contact_id, p
                           Assert.Contains(expected(i, 2), Column("grdLinked", "QBLinkID"))
                           Assert.DoesNotContain(expected(i, 2), Column("grdQuickBooksUnLinked", "QBLinkID"))
                       Next
+                      ' A host record already linked is not linked to a second office record of that name.
+                      Assert.Equal(1L, Sql("SELECT COUNT(*) FROM pref_job_codes WHERE QBLinkID = '80000050-1104537600'"))
                       ' Time records have no auto-match rule.
                       Load("Time records")
                       Assert.Equal({"Anna Berg"}, Column("grdLinked", "EmpName"))
@@ -213,6 +226,10 @@ INSERT INTO transaction_table (trans_id, transaction_date, amount, contact_id, p
         RunScreen(Sub()
                       Load("Employees")
                       ShowTab("UnLink")
+                      ' A row clicked before Refresh goes with the rows that Refresh reloads.
+                      ClickRow("grdBQUnLinked", "FirstName", "Carl")
+                      Click("Refresh")
+                      Assert.Equal(0, Grid("grdBQUnLinked").Selected.Rows.Count)
                       SelectRow("grdBQUnLinked", "FirstName", "Zoe")
                       SelectRow("grdQuickBooksUnLinked", "QBFirstName", "Carl")
                       Click("Link")
@@ -240,6 +257,16 @@ INSERT INTO transaction_table (trans_id, transaction_date, amount, contact_id, p
                       Assert.Empty(Column("grdLinked", "Company"))
                       Assert.Contains("Kent School District", Column("grdBQUnLinked", "Company"))
                       Assert.Contains("80000042-1104537600", Column("grdQuickBooksUnLinked", "QBLinkID"))
+                      ' Linked again, the new pair (now the only one) is picked by a click and unlinked.
+                      ShowTab("UnLink")
+                      SelectRow("grdBQUnLinked", "Company", "Kent School District")
+                      SelectRow("grdQuickBooksUnLinked", "QBLinkID", "80000042-1104537600")
+                      Click("Link")
+                      ShowTab("Link")
+                      ClickRow("grdLinked", "Company", "Kent School District")
+                      Click("UnLink")
+                      Assert.Equal("", Sql("SELECT QBLinkID FROM contact WHERE contact_id = 'cc2'"))
+                      Assert.Empty(Column("grdLinked", "Company"))
                       Load("Time records")
                       SelectRow("grdLinked", "EmpName", "Anna Berg")
                       Click("UnLink")
@@ -250,11 +277,14 @@ INSERT INTO transaction_table (trans_id, transaction_date, amount, contact_id, p
 
     <Fact>
     Public Sub FiltersNarrowTheGridsAndActiveOnlyIsSavedPerModule()
+        Sql("INSERT INTO contact (contact_id, contact_name) VALUES ('ce4', 'Rosa Quinn');
+             INSERT INTO address (contact_id, first_name, last_name, mailing_flag, billing_flag) VALUES ('ce4', 'Rosa', 'Quinn', 1, 0);
+             INSERT INTO user_table (user_id, contact_id, user_logon, status) VALUES ('u4', 'ce4', 'rosa', 'Active')")
         RunScreen(Sub()
                       Load("Employees")
                       ShowTab("UnLink")
                       ClickCheckBox("chkAOUMActive")
-                      Assert.Equal({"Carl"}, Column("grdBQUnLinked", "FirstName"))
+                      Assert.Equal({"Carl", "Rosa"}, Column("grdBQUnLinked", "FirstName"))
                       Assert.Equal("True", Sql("SELECT ParamValue FROM AOSTable WHERE ParamName = 'Employees_chkAOUMActive_ACTIVE'"))
                       ShowTab("Link")
                       Load("Job Codes")
@@ -263,7 +293,10 @@ INSERT INTO transaction_table (trans_id, transaction_date, amount, contact_id, p
                       Assert.Equal({"Design", "Travel", "Drafting"}, Column("grdBQUnLinked", "Description"))
                       Load("Employees")
                       Assert.True(Find(Of CheckBox)("chkAOUMActive").Checked)
-                      Assert.Equal({"Carl"}, Column("grdBQUnLinked", "FirstName"))
+                      Assert.Equal({"Carl", "Rosa"}, Column("grdBQUnLinked", "FirstName"))
+                      ' The search and Active Only both hold: Zoe Quist is inactive.
+                      Find(Of TextBox)("txtSearchBQ").Text = "Qui"
+                      Assert.Equal({"Rosa"}, Column("grdBQUnLinked", "FirstName"))
                       ' The search boxes.
                       Load("Job Codes")
                       Find(Of TextBox)("txtSearchBQ").Text = "Dra"

@@ -393,16 +393,9 @@ cmbPAProject_Closeup_Event:
             dlgFileBrowse.Multiselect = False
 
             If dlgFileBrowse.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                ' Keeps only the parent folder and file name: "C:\Data\Firm\books.qbw" becomes
-                ' "Firm\books.qbw". InStrRev is 1-based, so Substring at its result starts just
-                ' after the backslash.
-                dlgFileBrowse.FileName = dlgFileBrowse.FileName.Replace("/", "\") ' "\" separators, as split below
-                strCompanyName = dlgFileBrowse.FileName.Substring(0, dlgFileBrowse.FileName.LastIndexOf("\"))
-                strCompanyName = strCompanyName.Substring(InStrRev(strCompanyName, "\")) & "\"
-                txtbox.Text = dlgFileBrowse.FileName.Substring(InStrRev(dlgFileBrowse.FileName, "\"))
                 ' The ".pdf" to ".rpc" swap changes the name only when it contains ".pdf"; a .qbw
                 ' name passes through unchanged.
-                txtbox.Text = strCompanyName & txtbox.Text.Replace(".pdf", ".rpc")
+                txtbox.Text = dlgFileBrowse.FileName.Replace(".pdf", ".rpc")
             End If
 
             dlgFileBrowse = Nothing

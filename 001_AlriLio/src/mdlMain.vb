@@ -440,7 +440,7 @@ Module mdlMain
                         VA_Msg &= "\viewkind4\uc1\pard\b\fs24 There is a free " & gs_AppName & " QuickBooks Sync Application 2015 Update available. \b0\fs20 We recommend "
                         VA_Msg &= "that you download it now. Updates are provided to you via Internet by BRINOMEX Software Inc., "
                         VA_Msg &= "based on the most requested features and known problems.\par"
-                        VA_Msg &= "\par"
+                        VA_Msg &= "\par "
                         VA_Msg &= "Your Current Version is\b\fs24  \fs20 " & sCurrentVersion & "\par"
                         VA_Msg &= "\fs24 Upgrade Version available = " & sUpdateVersion & "\b0\i\f1\par"
                         VA_Msg &= "\b\i0\f0\par"

@@ -317,7 +317,7 @@ Partial Public Class clsBQQBProcs
                 ' pType is read only for ACTIVITY. Only PrefJobCode selects the preference table;
                 ' ProjectJobCode and the default None both check project_job_code.
                 If pType = eType.PrefJobCode Then
-                    strExecuteScalarQuery = "SELECT Count(*) FROM pref_job_code WHERE QBLinkID = '" & strQBLinkID & "';"
+                    strExecuteScalarQuery = "SELECT Count(*) FROM pref_job_codes WHERE QBLinkID = '" & strQBLinkID & "';"
                 Else
                     strExecuteScalarQuery = "SELECT Count(*) FROM project_job_code WHERE QBLinkID = '" & strQBLinkID & "';"
                 End If

@@ -273,11 +273,14 @@ Namespace Infragistics.Win.UltraWinGrid
             mOwner = owner
             Columns = New ColumnsCollection(owner)
             ColumnFilters = New ColumnFiltersCollection(owner)
+            RowFilters = New ColumnFiltersCollection(owner)
             Override = New UltraGridOverride(owner)
         End Sub
 
         Public ReadOnly Property Columns As ColumnsCollection
         Public ReadOnly Property ColumnFilters As ColumnFiltersCollection
+        ''' <summary>The filters of the band's Rows (RowsCollection.ColumnFilters).</summary>
+        Friend ReadOnly RowFilters As ColumnFiltersCollection
         Public ReadOnly Property Groups As New GroupsCollection
         Public ReadOnly Property Override As UltraGridOverride
 
@@ -490,9 +493,9 @@ Namespace Infragistics.Win.UltraWinGrid
     End Class
 
     ''' <summary>
-    ''' The filters of a band, one per column, reached both from the band and from the grid's
-    ''' Rows. A row shows when the columns that have conditions pass, all of them (And) or any
-    ''' one (Or); a column passes when all its conditions hold.
+    ''' The filters of a band, or of the grid's Rows, one per column; a row shows when it passes
+    ''' both sets. It passes a set when the columns that have conditions pass, all of them (And)
+    ''' or any one (Or); a column passes when all its conditions hold.
     ''' </summary>
     Public Class ColumnFiltersCollection
         Private ReadOnly mOwner As UltraGridBase

@@ -131,11 +131,8 @@ Namespace Infragistics.Win.UltraWinGrid
             If sortCol IsNot Nothing AndAlso sortCol.DataGridView Is mView Then
                 mView.Sort(sortCol, If(sortDir = SortOrder.Descending, System.ComponentModel.ListSortDirection.Descending, System.ComponentModel.ListSortDirection.Ascending))
             End If
-            Selected.Rows.List.RemoveAll(Function(r) r.View Is Nothing)
-            mView.ClearSelection()
-            For Each r As UltraGridRow In Selected.Rows.List
-                r.View.Selected = True
-            Next
+            Selected.Rows.List.RemoveAll(Function(r) r.View Is Nothing OrElse Not AllRows.Contains(r))
+            ShowSelection()
             mVisible = Nothing
             mFilling = False
         End Sub
@@ -164,6 +161,7 @@ Namespace Infragistics.Win.UltraWinGrid
             mFilling = True
             AddViewRow(row)
             mVisible = Nothing
+            ShowSelection()
             mFilling = False
         End Sub
 
@@ -187,6 +185,7 @@ Namespace Infragistics.Win.UltraWinGrid
             mView.Rows.Remove(row.View)
             row.View = Nothing
             mVisible = Nothing
+            ShowSelection()
             mFilling = False
         End Sub
 
@@ -268,6 +267,12 @@ Namespace Infragistics.Win.UltraWinGrid
                 SyncSelection()
                 Return
             End If
+            ShowSelection()
+        End Sub
+
+        ''' <summary>Shows Selected.Rows as the DataGridView's selection, also after the view has
+        ''' moved its current row by itself.</summary>
+        Private Sub ShowSelection()
             mBatch = True
             mView.ClearSelection()
             For Each r As UltraGridRow In Selected.Rows.List

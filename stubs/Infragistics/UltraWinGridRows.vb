@@ -117,9 +117,9 @@ Namespace Infragistics.Win.UltraWinGrid
             RefreshView()
         End Sub
 
-        ''' <summary>Whether the row passes the band's filters.</summary>
+        ''' <summary>Whether the row passes both the band's filters and those of its Rows.</summary>
         Friend Function Passes(ByVal row As UltraGridRow) As Boolean
-            Return DisplayLayout.Bands.Band.ColumnFilters.Passes(row)
+            Return DisplayLayout.Bands.Band.ColumnFilters.Passes(row) AndAlso DisplayLayout.Bands.Band.RowFilters.Passes(row)
         End Function
 
         Friend Function AddNewRow() As UltraGridRow
@@ -190,10 +190,10 @@ Namespace Infragistics.Win.UltraWinGrid
             End Get
         End Property
 
-        ''' <summary>The same filters as DisplayLayout.Bands(0).ColumnFilters.</summary>
+        ''' <summary>Filters of their own, beside DisplayLayout.Bands(0).ColumnFilters.</summary>
         Public ReadOnly Property ColumnFilters As ColumnFiltersCollection
             Get
-                Return mOwner.DisplayLayout.Bands(0).ColumnFilters
+                Return mOwner.DisplayLayout.Bands(0).RowFilters
             End Get
         End Property
 

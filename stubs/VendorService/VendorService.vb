@@ -56,9 +56,12 @@ Module VendorService
         If request(0) = "POST" Then
             Dim data(length - 1) As Byte
             Dim done As Integer = 0
-            While done < length
-                done += stream.Read(data, done, length - done)
+            Dim count As Integer = -1
+            While done < length AndAlso count <> 0
+                count = stream.Read(data, done, length - done)
+                done += count
             End While
+            ReDim Preserve data(done - 1)
             File.WriteAllBytes(Path.Combine(folder, "posts", Now.ToString("yyyyMMddHHmmssfff") & "_" & name & ".txt"), data)
         ElseIf File.Exists(Path.Combine(folder, name)) Then
             body = File.ReadAllBytes(Path.Combine(folder, name))
