@@ -363,7 +363,6 @@ cmbPAProject_Closeup_Event:
     End Sub
     Private Sub fp_OpenFile(ByVal txtbox As TextBox)
         Dim strInitialDir As String
-        Dim strCompanyName As String
         Dim dlgFileBrowse As OpenFileDialog
 
         Try
