@@ -26,11 +26,10 @@ Partial Public Class frmSettings
 				
 			Case "kSave"
 				Try
-					' Save errors are swallowed, so a failed save leaves the form open with no
-					' message.
+					' A failed save leaves the form open and shows the error message.
 					gf_SaveValues(fs_CurrentItem)
 				Catch eTb01 As Exception
-					
+					MsgBox(eTb01.Message, MsgBoxStyle.Critical, "Save Data")
 				End Try
 				
 			Case "kHelp"
@@ -455,7 +454,7 @@ Main02_cmdPAAdd_click_Event_Error:
 			' group again overwrites its payroll items instead of duplicating them.
 			pSQLQry = "DELETE FROM QBPayroll WHERE user_id = '{" & pEmpID & "}';"
 		Else
-			pSQLQry = "DELETE FROM QBPayroll WHERE EGID = '" & pEGID & "';"
+			pSQLQry = "DELETE FROM QBPayroll WHERE EGID = '{" & pEGID & "}';"
 		End If
 		
 		gf_ExecuteQuery(pSQLQry)

@@ -150,7 +150,7 @@ ErrHandler:
             End If
         ElseIf optEmpGroup.Checked Then
 
-            ls_Sql = "DELETE FROM QBPayroll WHERE QBPayroll.EGID = '" & Replace(cmbEmpGroups.Text, "'", "''") & "';"
+            ls_Sql = "DELETE FROM QBPayroll WHERE QBPayroll.EGID = '{" & Replace(cmbEmpGroups.Text, "'", "''") & "}';"
 
             If MessageBox.Show("Are you sure to want to remove the payroll item assigned to this employee group?", gs_AppName, MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                 Call gf_ExecuteQuery(ls_Sql)

@@ -393,7 +393,7 @@ Partial Public Class frmSettings
         If pSender = "cmbEmpPayroll" Then
             strSQL = "SELECT * FROM QBPayroll WHERE user_id = '{" & strID & "}';"
         Else
-            strSQL = "SELECT * FROM QBPayroll WHERE EGID = '" & strID & "';"
+            strSQL = "SELECT * FROM QBPayroll WHERE EGID = '{" & strID & "}';"
         End If
 
         On Error GoTo cmbEmpPayroll_Closeup_Event
