@@ -25,7 +25,7 @@ Partial Public Class frmSettings
 #Region "FORM BUTTONS"
     ''' <summary>
     ''' Assigns the chosen QuickBooks class either to every selected project or to one project
-    ''' group. The empty Catch means a failed update shows no message and plays no sound.
+    ''' group. A failed update shows a message and plays no sound.
     ''' </summary>
     Private Sub cmdAssignProjects_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAssignProjects.Click
         Dim i As Integer
@@ -72,12 +72,13 @@ Partial Public Class frmSettings
                 gp_playSound(strSound)
             End If
         Catch ex As Exception
-
+            Windows.Forms.Cursor.Current = Cursors.Default
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, gs_AppName)
         End Try
     End Sub
     ''' <summary>
     ''' Assigns the chosen class to selected activities and expenses, or to one activity or expense
-    ''' group. Errors are swallowed without a message.
+    ''' group. Errors are reported in a message.
     ''' </summary>
     Private Sub cmdAssignItems_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAssignItems.Click
         Dim i As Integer
@@ -141,7 +142,8 @@ Partial Public Class frmSettings
 
             End If
         Catch ex As Exception
-
+            Windows.Forms.Cursor.Current = Cursors.Default
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, gs_AppName)
         End Try
     End Sub
 #End Region
@@ -185,8 +187,10 @@ Partial Public Class frmSettings
                         cmbInvVendorID.Visible = True
                         ' Rows(0) needs the vendor list to hold at least one row. The first vendor
                         ' becomes the default.
-                        cmbInvVendorID.Rows(0).Selected = True
-                        cmbInvVendorID.Text = cmbInvVendorID.Rows(0).Cells("Name").Value
+                        If cmbInvVendorID.Rows.Count > 0 Then
+                            cmbInvVendorID.Rows(0).Selected = True
+                            cmbInvVendorID.Text = cmbInvVendorID.Rows(0).Cells("Name").Value
+                        End If
                     End If
                 End If
             Else
@@ -217,13 +221,13 @@ Partial Public Class frmSettings
             strSearchCriteria = cmbPAPG.Text
             lblPACurrentAssignment.Text = "Accounts assigned to this Project Group:"
         End If
-        ' This exits before the item combos are cleared, so an empty selection leaves the previous
-        ' values shown under the new label.
-        If strSearchCriteria = "" Then Exit Sub
+        ' The item combos are cleared before this exits, so an empty selection leaves them blank
+        ' under the new label.
         cmbPAItem1.Text = "" : cmbPAItem2.Text = "" : cmbPAItem3.Text = ""
         cmbPAItem4.Text = "" : cmbPAItem5.Text = "" : cmbPAItem6.Text = ""
         cmbPAItem7.Text = "" : cmbPAItem8.Text = "" : cmbPAItem9.Text = ""
         cmbPAItem10.Text = "" : cmbPAItem11.Text = "" : cmbPAItem12.Text = ""
+        If strSearchCriteria = "" Then Exit Sub
         strSearchCriteria = gf_CleanString2(strSearchCriteria)
         If pSender = "cmbPAProject" Then
             strSQL = "SELECT * FROM QBProjectAccounts WHERE ProjectID = '" & strSearchCriteria & "';"
