@@ -147,7 +147,7 @@ Partial Public Class frmSettings
         Me.lblVersion.Text = "Version " & System.Diagnostics.FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly.Location).FileVersion
 
         'Connect to the QB Application if necessary
-        If objQB.ConnectToQB(True) Then
+        If objQB IsNot Nothing AndAlso objQB.ConnectToQB(True) Then
             ' Host version and company file are read only when the connection succeeds; otherwise
             ' they keep their prior values.
             m_intQBHostVer = objQB.QBHostVer
@@ -189,7 +189,7 @@ Partial Public Class frmSettings
         ' edits made after loading count as changes.
         fb_DataHasChanged = False
 
-        Me.Visible = False
+        Me.Visible = True
         Cursor.Current = Cursors.Default
 
     End Sub
