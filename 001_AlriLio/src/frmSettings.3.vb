@@ -51,7 +51,6 @@ Partial Public Class frmSettings
             Dim lngColCount As Short
             For lngColCount = 0 To cmb.DisplayLayout.Bands(0).Columns.Count - 1
                 cmb.DisplayLayout.Bands(0).Columns.Remove(0)
-                cmb.DisplayLayout.Bands(0).Columns.Remove(0)
             Next
         End If
 
@@ -278,31 +277,31 @@ Partial Public Class frmSettings
                                     "ORDER BY Contact.user_id;"
 
                         rs = gf_GetDataTable(strSelect, cnGlobal)
-                        rw = rs.NewRow()
-                        rw("EmployeeID") = "00000000-0000-0000-0000-000000000001"
-                        rw("Name") = "Default"
-                        ' Each InsertAt index is one past the previous one. The five fixed rows
-                        ' therefore sit at positions 0 to 4, in this order, ahead of every
-                        ' employee the query returned.
-                        rs.Rows.InsertAt(rw, 0)
-                        rw = rs.NewRow()
-                        rw("EmployeeID") = "00000000-0000-0000-0000-000000000002"
-                        rw("Name") = "Project Leader"
-                        rs.Rows.InsertAt(rw, 1)
-                        rw = rs.NewRow()
-                        rw("EmployeeID") = "00000000-0000-0000-0000-000000000003"
-                        rw("Name") = "Principal"
-                        rs.Rows.InsertAt(rw, 2)
-                        rw = rs.NewRow()
-                        rw("EmployeeID") = "00000000-0000-0000-0000-000000000004"
-                        rw("Name") = "Orginator"
-                        rs.Rows.InsertAt(rw, 3)
-                        rw = rs.NewRow()
-                        rw("EmployeeID") = "00000000-0000-0000-0000-000000000005"
-                        rw("Name") = "----------------"
-                        rs.Rows.InsertAt(rw, 4)
-
                         If Not rs Is Nothing Then
+                            rw = rs.NewRow()
+                            rw("EmployeeID") = "00000000-0000-0000-0000-000000000001"
+                            rw("Name") = "Default"
+                            ' Each InsertAt index is one past the previous one. The five fixed rows
+                            ' therefore sit at positions 0 to 4, in this order, ahead of every
+                            ' employee the query returned.
+                            rs.Rows.InsertAt(rw, 0)
+                            rw = rs.NewRow()
+                            rw("EmployeeID") = "00000000-0000-0000-0000-000000000002"
+                            rw("Name") = "Project Leader"
+                            rs.Rows.InsertAt(rw, 1)
+                            rw = rs.NewRow()
+                            rw("EmployeeID") = "00000000-0000-0000-0000-000000000003"
+                            rw("Name") = "Principal"
+                            rs.Rows.InsertAt(rw, 2)
+                            rw = rs.NewRow()
+                            rw("EmployeeID") = "00000000-0000-0000-0000-000000000004"
+                            rw("Name") = "Orginator"
+                            rs.Rows.InsertAt(rw, 3)
+                            rw = rs.NewRow()
+                            rw("EmployeeID") = "00000000-0000-0000-0000-000000000005"
+                            rw("Name") = "----------------"
+                            rs.Rows.InsertAt(rw, 4)
+
                             With Me.cmbDefVendor
                                 .DisplayMember = "Name"
                                 .ValueMember = "EmployeeID"
