@@ -420,7 +420,7 @@ Partial Public Class frmSettings
                 chkSkiponRealtime.Visible = False
             Case "Estimates(QB)"
                 frameDate2.Visible = True
-                frameFilter1.Visible = True
+                frameFilter1.Visible = False
                 frameFilter2.Visible = False
                 frameFilter3.Visible = False
                 frameFilter4.Visible = False
