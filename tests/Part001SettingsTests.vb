@@ -261,7 +261,8 @@ Public Class Part001SettingsTests
 #End Region
 
     ' Runs the program with a command line and returns the texts of the message boxes it shows, in
-    ' turn; each is read with Ctrl+C (which copies a message box) and closed with Enter.
+    ' turn; each is read with Ctrl+C (which copies a message box) and closed with Enter. Windows
+    ' that copy nothing are passed over.
     Private Shared Function Messages(ByVal commandLine As String) As List(Of String)
         Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AlriLio.exe")
         Dim texts As New List(Of String)
@@ -270,11 +271,16 @@ Public Class Part001SettingsTests
                 Dim box As String = Tool("xdotool", "search --onlyvisible --maxdepth 1 --name .").Split({ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries).FirstOrDefault()
                 If box Is Nothing Then Continue While
                 Tool("xclip", "-selection clipboard -i /dev/null", False)
-                Dim copied As String = WaitFor(Function()
-                                                   Tool("xdotool", "key --window " & box & " ctrl+c")
-                                                   Dim clipboard As String = Tool("xclip", "-o -selection clipboard")
-                                                   Return If(clipboard = "", Nothing, clipboard)
-                                               End Function, 20)
+                Dim copied As String
+                Try
+                    copied = WaitFor(Function()
+                                         Tool("xdotool", "key --window " & box & " ctrl+c")
+                                         Dim clipboard As String = Tool("xclip", "-o -selection clipboard")
+                                         Return If(clipboard = "", Nothing, clipboard)
+                                     End Function, 5)
+                Catch ex As TimeoutException
+                    Continue While ' not a message box: a progress window
+                End Try
                 ' ---, caption, ---, text, ---, buttons, ---
                 Dim parts() As String = copied.Replace(ControlChars.Cr, "").Split({"---------------------------" & ControlChars.Lf}, StringSplitOptions.None)
                 texts.Add(parts(2).TrimEnd(ControlChars.Lf))
@@ -320,6 +326,14 @@ Public Class Part001SettingsTests
         texts = Messages("Nonsense?" & connection)
         Assert.Equal({usage}, texts)
         Assert.Equal(connection, Interaction.GetSetting("AO2015", "AOSettings", "Conn", ""))
+    End Sub
+
+    <Fact>
+    Public Sub GetCommandInQuotesBringsTheHostRecordsAndMarksTheSyncComplete()
+        Execute("INSERT INTO AOSTable VALUES ('QBSYNC_COMPLETE', '0');")
+        Dim texts As List(Of String) = Messages("\""GetEmployee?" & connection & "\""")
+        Assert.Equal({"Employees: " & Host("Employee", "Name").Length & " added, 0 updated, 0 skipped."}, texts)
+        Assert.Equal("1", Setting("QBSYNC_COMPLETE"))
     End Sub
 
     <Fact>

@@ -68,9 +68,9 @@ Public Class Part001UpdateTests
         End If
     End Sub
 
-    Private Sub Manifest(ByVal build As Integer)
-        Dim values As String() = {"1", "0", CStr(build), "http://www.brinomex.com/UserService/AOQBUpdate.exe", "0", "Download", "Low", "Fixes",
-                                  "http://www.brinomex.com/UserService/log.txt", "Faster sync of invoices.", "Log 42", "1.0." & build}
+    Private Sub Manifest(ByVal major As Integer, ByVal build As Integer)
+        Dim values As String() = {CStr(major), "0", CStr(build), "http://www.brinomex.com/UserService/AOQBUpdate.exe", "0", "Download", "Low", "Fixes",
+                                  "http://www.brinomex.com/UserService/log.txt", "Faster sync of invoices + payments.", "Log 42", major & ".0." & build}
         File.WriteAllText(Path.Combine(vendorFolder, "AOQB2015Updates.txt"), String.Concat(values.Select(Function(v, i) "Line" & i & vbCrLf & v & vbCrLf)))
     End Sub
 
@@ -81,16 +81,23 @@ Public Class Part001UpdateTests
         Dim update As Byte() = Enumerable.Range(0, 30000).Select(Function(i) CByte(i Mod 251)).ToArray()
         File.WriteAllBytes(Path.Combine(vendorFolder, "AOQBUpdate.exe"), update)
 
-        Manifest(0)
+        Manifest(1, 0)
         Answering(New Dictionary(Of String, String) From {{"Update Available", "Close"}}, Sub() AlriLio.mdlMain.gp_GetUpdates(True))
         Assert.Empty(seen)
 
-        Manifest(9)
-        Answering(New Dictionary(Of String, String) From {{"Faster sync of invoices.", "Download"}, {"install the recently downloaded update", "No"}},
+        ' A newer major version is newer whatever its build.
+        Manifest(2, 0)
+        Answering(New Dictionary(Of String, String) From {{"Upgrade Version available = 2.0.0", "Close"}}, Sub() AlriLio.mdlMain.gp_GetUpdates(True))
+        Assert.Single(seen)
+        seen.Clear()
+
+        Manifest(1, 9)
+        Answering(New Dictionary(Of String, String) From {{"Faster sync of invoices", "Download"}, {"install the recently downloaded update", "No"}},
                   Sub() AlriLio.mdlMain.gp_GetUpdates(True))
         Assert.Equal(2, seen.Count)
         Assert.Contains("Upgrade Version available = 1.0.9", seen(0))
         Assert.Contains("Your Current Version is", seen(0))
+        Assert.Contains("Faster sync of invoices + payments.", seen(0))
         Assert.Equal(update, File.ReadAllBytes(Path.Combine(programFolder, "AOQBUpdate.exe")))
         Assert.True(File.Exists(Path.Combine(programFolder, "AOQB2015Updates.txt")))
     End Sub

@@ -48,7 +48,7 @@ Module mdlMain
                 If CmdLine.StartsWith(Chr(34)) Then
                     CmdLine = CmdLine.Substring(1, CmdLine.Length - 1)
                 End If
-                If CmdLine.EndsWith("""y(") Then
+                If CmdLine.EndsWith(Chr(34)) Then
                     CmdLine = CmdLine.Substring(0, CmdLine.Length - 1)
                 End If
                 Param = CmdLine.Split(CType("?", Char))
@@ -123,7 +123,7 @@ Module mdlMain
                 ConnToCheck.Close()
                 ConnToCheck = Nothing
             Catch ex As Exception
-
+                If ConnToCheck IsNot Nothing Then ConnToCheck.Close()
             End Try
 
             SaveSetting("AO2015", "AOSettings", "Conn", Param(1))
@@ -153,6 +153,7 @@ Module mdlMain
                 End Try
                 ConnToCheck.Close()
                 ConnToCheck = Nothing
+                End
                 Exit Sub
             ElseIf Param(0).ToLower.StartsWith("send") Then
                 fp_SendToQB(Param)
@@ -271,56 +272,56 @@ Module mdlMain
                 GetDataFromQB(4, "", False, False)
                 g_objAOQB.ConnectToQB(False)
                 g_objAOQB = Nothing
-                End
+                Exit Sub
             Case "getexpense"
                 gs_ConnectString = strArray(1)
                 g_objAOQB = New CAOQBBridge
                 GetDataFromQB(5, "", False, False)
                 g_objAOQB.ConnectToQB(False)
                 g_objAOQB = Nothing
-                End
+                Exit Sub
             Case "getemployee"
                 gs_ConnectString = strArray(1)
                 g_objAOQB = New CAOQBBridge
                 GetDataFromQB(0, "", False, False)
                 g_objAOQB.ConnectToQB(False)
                 g_objAOQB = Nothing
-                End
+                Exit Sub
             Case "getvendor"
                 gs_ConnectString = strArray(1)
                 g_objAOQB = New CAOQBBridge
                 GetDataFromQB(1, "", False, False)
                 g_objAOQB.ConnectToQB(False)
                 g_objAOQB = Nothing
-                End
+                Exit Sub
             Case "getclient"
                 gs_ConnectString = strArray(1)
                 g_objAOQB = New CAOQBBridge
                 GetDataFromQB(2, "", False, False)
                 g_objAOQB.ConnectToQB(False)
                 g_objAOQB = Nothing
-                End
+                Exit Sub
             Case "getproject"
                 gs_ConnectString = strArray(1)
                 g_objAOQB = New CAOQBBridge
                 GetDataFromQB(3, "", False, False)
                 g_objAOQB.ConnectToQB(False)
                 g_objAOQB = Nothing
-                End
+                Exit Sub
             Case "gettimeentry"
                 gs_ConnectString = strArray(1)
                 g_objAOQB = New CAOQBBridge
                 GetDataFromQB(8, "", False, False)
                 g_objAOQB.ConnectToQB(False)
                 g_objAOQB = Nothing
-                End
+                Exit Sub
             Case "getexpenseentry"
                 gs_ConnectString = strArray(1)
                 g_objAOQB = New CAOQBBridge
                 GetDataFromQB(7, "", False, False)
                 g_objAOQB.ConnectToQB(False)
                 g_objAOQB = Nothing
-                End
+                Exit Sub
             Case "getinvoice"
                 gs_ConnectString = strArray(1)
                 g_objAOQB = New CAOQBBridge
@@ -328,14 +329,14 @@ Module mdlMain
                 GetDataFromQB(14, "", True, False)
                 g_objAOQB.ConnectToQB(False)
                 g_objAOQB = Nothing
-                End
+                Exit Sub
             Case "getpayment"
                 gs_ConnectString = strArray(1)
                 g_objAOQB = New CAOQBBridge
                 GetDataFromQB(10, "", False, False)
                 g_objAOQB.ConnectToQB(False)
                 g_objAOQB = Nothing
-                End
+                Exit Sub
             Case "getall"
                 gs_ConnectString = strArray(1)
                 g_objAOQB = New CAOQBBridge
@@ -355,7 +356,7 @@ Module mdlMain
                 gf_WriteSettings("", "AOQB_CANCELPRESSED", 0)
                 g_objAOQB.ConnectToQB(False)
                 g_objAOQB = Nothing
-                End
+                Exit Sub
         End Select
     End Sub
 
@@ -413,7 +414,7 @@ Module mdlMain
             sMajor = Diagnostics.FileVersionInfo.GetVersionInfo(Reflection.Assembly.GetExecutingAssembly.Location).FileMajorPart
             sMinor = Diagnostics.FileVersionInfo.GetVersionInfo(Reflection.Assembly.GetExecutingAssembly.Location).FileMinorPart
             sBuild = Diagnostics.FileVersionInfo.GetVersionInfo(Reflection.Assembly.GetExecutingAssembly.Location).FileBuildPart
-            If CInt(sReleaseMajor) >= CInt(sMajor) And CInt(sReleaseMinor) >= CInt(sMinor) And CInt(sReleaseBuild) > CInt(sBuild) Then
+            If CInt(sReleaseMajor) > CInt(sMajor) OrElse (CInt(sReleaseMajor) = CInt(sMajor) AndAlso (CInt(sReleaseMinor) > CInt(sMinor) OrElse (CInt(sReleaseMinor) = CInt(sMinor) AndAlso CInt(sReleaseBuild) > CInt(sBuild)))) Then
                 'there is a new version
                 If sError <> "1" Then
                     VA_Doc = ""
@@ -525,6 +526,9 @@ Module mdlMain
                     Application.DoEvents()
                     If gb_CancelPressed Then
                         gb_CancelPressed = False
+                        NewStream.Close()
+                        Writer.Close()
+                        msgf.Close()
                         GoTo Out
                     End If
                 Loop While B <> 0
@@ -555,7 +559,7 @@ Module mdlMain
 Out:
                 Return "Done"
             Else
-                Dim RStream As New System.IO.StreamReader(Response.GetResponseStream, System.Text.Encoding.UTF7)
+                Dim RStream As New System.IO.StreamReader(Response.GetResponseStream, System.Text.Encoding.UTF8)
                 Dim Text As String = RStream.ReadToEnd
                 RStream.Close()
                 Return Text
