@@ -408,10 +408,14 @@ ErrHandler:
         ElseIf (objRet.StatusCode = 1) Then
             funGetJournalEntries = Nothing
         Else
+            MessageBox.Show("Problem was encountered while getting" + vbCr + _
+                           "Journal Entries from QuickBooks.", gs_AppName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             funGetJournalEntries = Nothing
         End If
         Exit Function
 ErrHandler:
+        MessageBox.Show("Problem was encountered while getting" + vbCr + _
+                       "Journal Entries from QuickBooks.", gs_AppName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         funGetJournalEntries = Nothing
     End Function
 #End Region
@@ -528,7 +532,7 @@ ErrHandler:
                             If objInvoiceRet.ORInvoiceLineRetList.GetAt(intInvoiceLineRetListCtr).InvoiceLineRet.Amount.GetValue < 0 Then
 
                                 ''' '''' If the retainer is nothing but an item applied to another item
-                                If objInvoiceRet.ORInvoiceLineRetList.Count = 2 AndAlso (objInvoiceRet.ORInvoiceLineRetList.GetAt(0).InvoiceLineRet.ItemRef.FullName.GetValue = "AORetainerChargeItem" And objInvoiceRet.ORInvoiceLineRetList.GetAt(1).InvoiceLineRet.ItemRef.FullName.GetValue = "AORetainerPayment") Then
+                                If objInvoiceRet.ORInvoiceLineRetList.Count = 2 AndAlso (funIsLineItem(objInvoiceRet.ORInvoiceLineRetList.GetAt(0), "AORetainerChargeItem") AndAlso funIsLineItem(objInvoiceRet.ORInvoiceLineRetList.GetAt(1), "AORetainerPayment")) Then
                                     Continue For
                                 End If
                                 dRowQB = dtQBRecords.NewRow
@@ -600,7 +604,7 @@ ErrHandler:
                             boolIsRetainerTransfer = True
                         End If
 
-                        If boolIsRetainerTransfer = False AndAlso objJournalEntryRet.ORJournalLineList.GetAt(intJournalLineCtr + 1) IsNot Nothing AndAlso objJournalEntryRet.ORJournalLineList.GetAt(intJournalLineCtr + 1).JournalDebitLine IsNot Nothing AndAlso objJournalEntryRet.ORJournalLineList.GetAt(intJournalLineCtr + 1).JournalDebitLine.AccountRef IsNot Nothing AndAlso objJournalEntryRet.ORJournalLineList.GetAt(intJournalLineCtr + 1).JournalDebitLine.AccountRef.FullName IsNot Nothing Then
+                        If boolIsRetainerTransfer = False AndAlso intJournalLineCtr + 1 < objJournalEntryRet.ORJournalLineList.Count AndAlso objJournalEntryRet.ORJournalLineList.GetAt(intJournalLineCtr + 1) IsNot Nothing AndAlso objJournalEntryRet.ORJournalLineList.GetAt(intJournalLineCtr + 1).JournalDebitLine IsNot Nothing AndAlso objJournalEntryRet.ORJournalLineList.GetAt(intJournalLineCtr + 1).JournalDebitLine.AccountRef IsNot Nothing AndAlso objJournalEntryRet.ORJournalLineList.GetAt(intJournalLineCtr + 1).JournalDebitLine.AccountRef.FullName IsNot Nothing Then
                             If objJournalEntryRet.ORJournalLineList.GetAt(intJournalLineCtr + 1).JournalDebitLine IsNot Nothing AndAlso objJournalEntryRet.ORJournalLineList.GetAt(intJournalLineCtr + 1).JournalDebitLine.AccountRef.FullName.GetValue = "AOUnearnedRetAccount" Then
                                 boolIsRetainerTransfer = True
                             End If
@@ -652,6 +656,12 @@ ErrHandler:
             ' far.
             Return Nothing
         End Try
+    End Function
+
+    Private Shared Function funIsLineItem(ByVal objLine As IORInvoiceLineRet, ByVal strItemName As String) As Boolean
+        Return objLine IsNot Nothing AndAlso objLine.InvoiceLineRet IsNot Nothing AndAlso _
+            objLine.InvoiceLineRet.ItemRef IsNot Nothing AndAlso objLine.InvoiceLineRet.ItemRef.FullName IsNot Nothing AndAlso _
+            objLine.InvoiceLineRet.ItemRef.FullName.GetValue = strItemName
     End Function
 #End Region
 
