@@ -95,7 +95,7 @@ Partial Friend Class frmMainQBLink
             .Add("Invoices")
             .Add("Payments")
         End With
-        ComboCol.Text = "Employees"
+        ComboCol.Text = "Job Codes"
         dmSelected = mdlDecl.DataModule.Activity
 
         grdLinked.DataSource = mdlDecl.LinkedTables.Activity
