@@ -671,9 +671,9 @@ Partial Friend Class frmMainQBLink
                     .Columns("QBLinkID").Hidden = True
                     .Columns("QBLinkID").Group = .Groups("QuickBooks")
                     .Columns("isActive").Hidden = True
-                    .Columns("QBLinkID").Group = .Groups("ArchiOffice")
+                    .Columns("isActive").Group = .Groups("ArchiOffice")
                     .Columns("isQBActive").Hidden = True
-                    .Columns("QBLinkID").Group = .Groups("QuickBooks")
+                    .Columns("isQBActive").Group = .Groups("QuickBooks")
 
                 End With
             ' Time records are compared by employee, job code, project, date and hours. Each
