@@ -26,10 +26,10 @@ Public Class frmSendMessage
 
     Private Sub cmdSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSend.Click
 
-        Dim streamOut As StreamWriter
+        Dim streamOut As StreamWriter = Nothing
         Dim httpReq As HttpWebRequest
-        Dim httpResp As HttpWebResponse
-        Dim streamIn As StreamReader
+        Dim httpResp As HttpWebResponse = Nothing
+        Dim streamIn As StreamReader = Nothing
         Dim result As String = ""
         Dim data As String = ""
 
@@ -58,6 +58,12 @@ Public Class frmSendMessage
 
         Finally
             ' The form closes whether the post succeeds or fails, and any error is discarded.
+            Try
+                If streamIn IsNot Nothing Then streamIn.Close()
+                If httpResp IsNot Nothing Then httpResp.Close()
+                If streamOut IsNot Nothing Then streamOut.Close()
+            Catch
+            End Try
             Me.Close()
         End Try
     End Sub
