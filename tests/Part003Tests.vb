@@ -47,10 +47,13 @@ Public Class Part003Tests
         Dim port As Integer
         Dim server As Process = StartFtpServer(root, port)
         Try
-            Dim instrument As PelriRa.clsInstrument = NewInstrument("ftp://127.0.0.1:" & port & "/")
+            Dim instrument As PelriRa.clsInstrument = NewInstrument("")
             instrument.StartUsageTrack("frmTwo")
             instrument.EndUsageTrack("frmTwo")
-            instrument.FTPUsageLogToBRINOMEX()
+            ' With no server to take it, the usage stays for the next upload.
+            NewInstrument("ftp://127.0.0.1:" & FreePort() & "/").FTPUsageLogToBRINOMEX()
+            Assert.NotNull(UsageKey("frmTwo"))
+            NewInstrument("ftp://127.0.0.1:" & port & "/").FTPUsageLogToBRINOMEX()
         Finally
             StopServer(server)
         End Try

@@ -159,11 +159,11 @@ Public Class clsInstrument
         'Write the Usage data present in Registry to CSV file
         Call gf_WriteRegistryToCSVFile()
 
-        'Call the FTP upload code
-        Call gf_UploadFTPFile()
-
-        'Delete the registry keys
-        Call gp_DeleteKeys(gs_AppCode, "Usage")
+        'Call the FTP upload code; the registry keys stay for the next upload when it fails
+        If gf_UploadFTPFile() Then
+            'Delete the registry keys
+            Call gp_DeleteKeys(gs_AppCode, "Usage")
+        End If
 
         'Delete the CSV file
         Call gp_DeleteCSVFile(gs_AppCode, "Usage")

@@ -152,10 +152,13 @@ Module mdlGeneralModule
         ' key and removes the whole subtree.
         RegMyParent = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Section, True)
         If Not RegMyParent Is Nothing Then
+            RegMyParent.Close()
             RegVar.DeleteSubKeyTree(MyParam)
             RegVar.Close()
             RegVar = Nothing
 
+        ElseIf Not RegVar Is Nothing Then
+            RegVar.Close()
         End If
         RegMyParent = Nothing
 
@@ -231,45 +234,50 @@ Module mdlGeneralModule
 
             RegVar = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sUsageKey)
 
-            If Not RegVar Is Nothing Then
+            Try
 
-                If RegVar.SubKeyCount > 0 Then
+                If Not RegVar Is Nothing Then
 
-                    sModuleNames = RegVar.GetSubKeyNames
+                    If RegVar.SubKeyCount > 0 Then
 
-                    For i = 0 To sModuleNames.Length - 1
+                        sModuleNames = RegVar.GetSubKeyNames
 
-                        sModuleName = sModuleNames(i)
-                        ' The shared gs_ variables are overwritten for each module, so after the
-                        ' loop they hold the last module's values.
-                        mdlGeneralModule.gs_FormName = sModuleName
+                        For i = 0 To sModuleNames.Length - 1
 
-                        mdlGeneralModule.gs_Seconds = gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "Seconds", "0")
-                        mdlGeneralModule.gs_Count = gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "Count", "0")
-                        ' The registry string is converted to Date with the current culture before
-                        ' MakeUSDATE runs, so a bad stored date throws here and is caught by the
-                        ' outer handler.
-                        mdlGeneralModule.gs_StartDate = MakeUSDATE(gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "FirstTimeStartDate", Now.ToString), True)
-                        mdlGeneralModule.gs_EndDate = MakeUSDATE(gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "EndDate", Now.ToString), True)
+                            sModuleName = sModuleNames(i)
+                            ' The shared gs_ variables are overwritten for each module, so after the
+                            ' loop they hold the last module's values.
+                            mdlGeneralModule.gs_FormName = sModuleName
 
-                        ' Column order must match the header written when the file is created, and
-                        ' each field is wrapped in double quotes.
-                        sLine = """" & mdlGeneralModule.gs_ProductCode & """,""" & mdlGeneralModule.gs_FormName & """,""" & mdlGeneralModule.gs_Seconds _
-                            & """,""" & mdlGeneralModule.gs_Count & """,""" & mdlGeneralModule.gs_StartDate & """,""" & mdlGeneralModule.gs_EndDate _
-                            & """,""" & mdlGeneralModule.gs_CompanyName & """,""" & TimeZone.CurrentTimeZone.ToUniversalTime(Now) & """,""" & mdlGeneralModule.gs_LicenseKey & """,""" _
-                            & mdlGeneralModule.gs_ProductVersion & """,""" & mdlGeneralModule.gs_DataProvider & """"
+                            mdlGeneralModule.gs_Seconds = gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "Seconds", "0")
+                            mdlGeneralModule.gs_Count = gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "Count", "0")
+                            ' The registry string is converted to Date with the current culture before
+                            ' MakeUSDATE runs, so a bad stored date throws here and is caught by the
+                            ' outer handler.
+                            mdlGeneralModule.gs_StartDate = MakeUSDATE(gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "FirstTimeStartDate", Now.ToString), True)
+                            mdlGeneralModule.gs_EndDate = MakeUSDATE(gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "EndDate", Now.ToString), True)
 
-                        CSVFileStreamWriter.WriteLine(sLine)
-                        CSVFileStreamWriter.Flush()
-                    Next
+                            ' Column order must match the header written when the file is created, and
+                            ' each field is wrapped in double quotes.
+                            sLine = """" & mdlGeneralModule.gs_ProductCode & """,""" & mdlGeneralModule.gs_FormName & """,""" & mdlGeneralModule.gs_Seconds _
+                                & """,""" & mdlGeneralModule.gs_Count & """,""" & mdlGeneralModule.gs_StartDate & """,""" & mdlGeneralModule.gs_EndDate _
+                                & """,""" & mdlGeneralModule.gs_CompanyName & """,""" & TimeZone.CurrentTimeZone.ToUniversalTime(Now) & """,""" & mdlGeneralModule.gs_LicenseKey & """,""" _
+                                & mdlGeneralModule.gs_ProductVersion & """,""" & mdlGeneralModule.gs_DataProvider & """"
 
-                    RegVar.Close()
+                            CSVFileStreamWriter.WriteLine(sLine)
+                            CSVFileStreamWriter.Flush()
+                        Next
+
+                        RegVar.Close()
+
+                    End If
 
                 End If
 
-            End If
-
-            CSVFileStreamWriter.Close()
+            Finally
+                If Not RegVar Is Nothing Then RegVar.Close()
+                CSVFileStreamWriter.Close()
+            End Try
 
         Catch ex As Exception
 
@@ -338,14 +346,14 @@ Module mdlGeneralModule
                     strm.Close()
                 End Using
             Catch ex As Exception
+                Return False
             Finally
                 fs.Close()
             End Try
         End Using
 
         requestObj = Nothing
-        ' Returns True whether or not the transfer succeeded, because exceptions inside the upload
-        ' block are caught and dropped.
+        ' Returns True when the upload block completed; an exception inside it returns False.
         Return True
 
     End Function
@@ -475,7 +483,7 @@ Module mdlGeneralModule
 
         Catch ex As Exception
             '' Error is returned if Timeout occured. So passing that to web service
-            If ex.Message.Contains("timed out") Then
+            If ex.Message.Contains("timed out") OrElse (TypeOf ex Is WebException AndAlso DirectCast(ex, WebException).Status = WebExceptionStatus.Timeout) Then
                 '' Used this type of word, because I know that this word is available in the web service. 
                 '' So ensuring that timeout message is coming to web service, else there may be some disconnection happened.
                 pReturnedMessage = "timed out error"
@@ -506,79 +514,85 @@ Module mdlGeneralModule
             sUsageKey = "SOFTWARE\BRINOMEX\" & mdlGeneralModule.gs_AppCode & "\Usage"
             RegVar = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sUsageKey)
 
-            If Not RegVar Is Nothing Then
+            Try
 
-                If RegVar.SubKeyCount > 0 Then
+                If Not RegVar Is Nothing Then
 
-                    sModuleNames = RegVar.GetSubKeyNames
+                    If RegVar.SubKeyCount > 0 Then
 
-                    writer.WriteStartArray()
+                        sModuleNames = RegVar.GetSubKeyNames
 
-                    For i = 0 To sModuleNames.Length - 1
+                        writer.WriteStartArray()
 
-                        sModuleName = sModuleNames(i)
-                        mdlGeneralModule.gs_FormName = sModuleName
+                        For i = 0 To sModuleNames.Length - 1
 
-                        mdlGeneralModule.gs_Seconds = gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "Seconds", "0")
-                        mdlGeneralModule.gs_Count = gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "Count", "0")
-                        ' Without the long-date flag the JSON dates carry no time, while the CSV
-                        ' dates include it.
-                        mdlGeneralModule.gs_StartDate = MakeUSDATE(gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "FirstTimeStartDate", Now.ToString))
-                        mdlGeneralModule.gs_EndDate = MakeUSDATE(gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "EndDate", Now.ToString))
+                            sModuleName = sModuleNames(i)
+                            mdlGeneralModule.gs_FormName = sModuleName
 
-                        writer.WriteStartObject()
+                            mdlGeneralModule.gs_Seconds = gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "Seconds", "0")
+                            mdlGeneralModule.gs_Count = gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "Count", "0")
+                            ' Without the long-date flag the JSON dates carry no time, while the CSV
+                            ' dates include it.
+                            mdlGeneralModule.gs_StartDate = MakeUSDATE(gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "FirstTimeStartDate", Now.ToString))
+                            mdlGeneralModule.gs_EndDate = MakeUSDATE(gf_GetRegSetting(mdlGeneralModule.gs_AppCode & "\Usage", sModuleName, "EndDate", Now.ToString))
 
-                        writer.WriteMember("ProdCode")
-                        writer.WriteString(mdlGeneralModule.gs_ProductCode)
+                            writer.WriteStartObject()
 
-                        writer.WriteMember("ModuleID")
-                        writer.WriteString(mdlGeneralModule.gs_FormName)
+                            writer.WriteMember("ProdCode")
+                            writer.WriteString(mdlGeneralModule.gs_ProductCode)
 
-                        writer.WriteMember("Seconds")
-                        writer.WriteNumber(mdlGeneralModule.gs_Seconds)
+                            writer.WriteMember("ModuleID")
+                            writer.WriteString(mdlGeneralModule.gs_FormName)
 
-                        writer.WriteMember("Count")
-                        writer.WriteNumber(mdlGeneralModule.gs_Count)
+                            writer.WriteMember("Seconds")
+                            writer.WriteNumber(mdlGeneralModule.gs_Seconds)
 
-                        writer.WriteMember("StartDate")
-                        writer.WriteString(mdlGeneralModule.gs_StartDate)
+                            writer.WriteMember("Count")
+                            writer.WriteNumber(mdlGeneralModule.gs_Count)
 
-                        writer.WriteMember("EndDate")
-                        writer.WriteString(mdlGeneralModule.gs_EndDate)
+                            writer.WriteMember("StartDate")
+                            writer.WriteString(mdlGeneralModule.gs_StartDate)
 
-                        writer.WriteMember("CompanyName")
-                        writer.WriteString(mdlGeneralModule.gs_CompanyName)
+                            writer.WriteMember("EndDate")
+                            writer.WriteString(mdlGeneralModule.gs_EndDate)
+
+                            writer.WriteMember("CompanyName")
+                            writer.WriteString(mdlGeneralModule.gs_CompanyName)
 
 
-                        writer.WriteMember("LogDate")
+                            writer.WriteMember("LogDate")
 
-                        '//Convert to US Date format
-                        writer.WriteString(MakeUSDATE(TimeZone.CurrentTimeZone.ToUniversalTime(Now), True))
+                            '//Convert to US Date format
+                            writer.WriteString(MakeUSDATE(TimeZone.CurrentTimeZone.ToUniversalTime(Now), True))
 
-                        writer.WriteMember("LicenseKey")
-                        writer.WriteString(mdlGeneralModule.gs_LicenseKey)
+                            writer.WriteMember("LicenseKey")
+                            writer.WriteString(mdlGeneralModule.gs_LicenseKey)
 
-                        writer.WriteMember("ProductVersion")
-                        writer.WriteString(mdlGeneralModule.gs_ProductVersion)
+                            writer.WriteMember("ProductVersion")
+                            writer.WriteString(mdlGeneralModule.gs_ProductVersion)
 
-                        writer.WriteMember("DataProvider")
-                        writer.WriteString(mdlGeneralModule.gs_DataProvider)
+                            writer.WriteMember("DataProvider")
+                            writer.WriteString(mdlGeneralModule.gs_DataProvider)
 
-                        writer.WriteMember("UserID")
-                        writer.WriteString(mdlGeneralModule.gs_UserID)
+                            writer.WriteMember("UserID")
+                            writer.WriteString(mdlGeneralModule.gs_UserID)
 
-                        writer.WriteEndObject()
+                            writer.WriteEndObject()
 
-                    Next
+                        Next
 
-                    writer.WriteEndArray()
-                    writer.Flush()
-                    RegVar.Close()
+                        writer.WriteEndArray()
+                        writer.Flush()
+                        RegVar.Close()
+                    End If
                 End If
-            End If
+            Finally
+                If Not RegVar Is Nothing Then RegVar.Close()
+            End Try
         Catch ex As Exception
 
             mdlGeneralModule.gp_ExceptionHandler(ex)
+            Return String.Empty
 
         End Try
 
