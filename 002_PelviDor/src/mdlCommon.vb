@@ -1,5 +1,5 @@
 ''' <summary>
-''' The number formats under the names frmMainQBLink.3.vb reads them; they are kept in mdlDecl.[Global].
+''' The number formats under the names frmMainQBLink.LinkedGridLayout.vb reads them; they are kept in mdlDecl.[Global].
 ''' A Class, so that these names do not hide the [Global] ones that clsProcs sets.
 ''' </summary>
 Friend NotInheritable Class mdlCommon
