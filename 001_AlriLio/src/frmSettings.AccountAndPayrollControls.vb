@@ -326,7 +326,7 @@ Partial Public Class frmSettings
             grdExpCode.InitializeLayout, _
             grdInvItems.InitializeLayout
 
-        gp_SetColorScheme(sender, True, False, False, False, QBVER2002, 0)
+        gp_SetColorScheme(sender, True, False, False, False, 10, 0)
         sender.DisplayLayout.Override.SelectTypeRow = Infragistics.Win.UltraWinGrid.SelectType.Extended
 
         If sender.name = "grdActivity" Then
@@ -348,7 +348,7 @@ Partial Public Class frmSettings
             cmbInvExp.InitializeLayout, _
             cmbInvVendorID.InitializeLayout
 
-        gp_SetColorScheme(sender, False, False, False, False, QBVER2002, 0)
+        gp_SetColorScheme(sender, False, False, False, False, 10, 0)
 
     End Sub
 
@@ -357,7 +357,7 @@ Partial Public Class frmSettings
             cmbGP3.InitializeLayout, _
             cmbGP4.InitializeLayout
 
-        gp_SetColorScheme(sender, False, False, False, False, QBVER2002, 0)
+        gp_SetColorScheme(sender, False, False, False, False, 10, 0)
 
     End Sub
 
@@ -433,7 +433,7 @@ cmbEmpPayroll_Closeup_Event:
     End Sub
 
     Private Sub cmbPayroll_InitializeLayout(ByVal sender As System.Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles cmbPayroll.InitializeLayout, cmbEmpPayroll.InitializeLayout, cmbEmpGroups.InitializeLayout, cmbPayrollItems1.InitializeLayout, cmbPayrollItems9.InitializeLayout, cmbPayrollItems7.InitializeLayout, cmbPayrollItems6.InitializeLayout, cmbPayrollItems5.InitializeLayout, cmbPayrollItems4.InitializeLayout, cmbPayrollItems3.InitializeLayout, cmbPayrollItems2.InitializeLayout, cmbPayrollItems11.InitializeLayout, cmbPayrollItems10.InitializeLayout, cmbPayrollAcct.InitializeLayout
-        gp_SetColorScheme(sender, False, False, False, False, QBVER2002, 0)
+        gp_SetColorScheme(sender, False, False, False, False, 10, 0)
         If sender.name = "cmbEmpPayroll" Then
             e.Layout.Bands(0).Columns("EmployeeID").Hidden = True
             sender.DisplayMember = "EmpFName"

@@ -459,7 +459,7 @@ Partial Class frmSettings
         Me.lblConTypes.Location = New System.Drawing.Point(245, 524)
         Me.lblConTypes.Name = "lblConTypes"
         Me.lblConTypes.Size = New System.Drawing.Size(207, 17)
-        Me.lblConTypes.TabIndex = QBVER2003
+        Me.lblConTypes.TabIndex = 12
         Me.lblConTypes.Text = "Treat these contact type(s) as vendors:"
         '
         'txtConType
@@ -490,14 +490,14 @@ Partial Class frmSettings
         Me.Label2.BackColor = System.Drawing.Color.Transparent
         Me.Label2.Location = New System.Drawing.Point(6, 15)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(91, QBVER2004)
-        Me.Label2.TabIndex = QBVER2002
+        Me.Label2.Size = New System.Drawing.Size(91, 13)
+        Me.Label2.TabIndex = 10
         Me.Label2.Text = "QuickBooks File"
         '
         'txtQBDB
         '
         Me.txtQBDB.AcceptsReturn = True
-        Me.txtQBDB.Location = New System.Drawing.Point(98, QBVER2003)
+        Me.txtQBDB.Location = New System.Drawing.Point(98, 12)
         Me.txtQBDB.Name = "txtQBDB"
         Me.txtQBDB.Size = New System.Drawing.Size(348, 20)
         Me.txtQBDB.TabIndex = 0
@@ -516,7 +516,7 @@ Partial Class frmSettings
         Me.lblVersion.BackColor = System.Drawing.Color.Transparent
         Me.lblVersion.Location = New System.Drawing.Point(373, 538)
         Me.lblVersion.Name = "lblVersion"
-        Me.lblVersion.Size = New System.Drawing.Size(134, QBVER2004)
+        Me.lblVersion.Size = New System.Drawing.Size(134, 13)
         Me.lblVersion.TabIndex = 7
         Me.lblVersion.Text = "Version 8.0"
         Me.lblVersion.TextAlign = System.Drawing.ContentAlignment.TopRight
@@ -527,7 +527,7 @@ Partial Class frmSettings
         Me.lblSync.ForeColor = System.Drawing.Color.RoyalBlue
         Me.lblSync.Location = New System.Drawing.Point(4, 538)
         Me.lblSync.Name = "lblSync"
-        Me.lblSync.Size = New System.Drawing.Size(152, QBVER2004)
+        Me.lblSync.Size = New System.Drawing.Size(152, 13)
         Me.lblSync.TabIndex = 6
         Me.lblSync.Text = "Last Sync Time:"
         Me.lblSync.TextAlign = System.Drawing.ContentAlignment.TopRight
@@ -537,7 +537,7 @@ Partial Class frmSettings
         Me.lblSyncTime.BackColor = System.Drawing.Color.Transparent
         Me.lblSyncTime.Location = New System.Drawing.Point(162, 538)
         Me.lblSyncTime.Name = "lblSyncTime"
-        Me.lblSyncTime.Size = New System.Drawing.Size(202, QBVER2004)
+        Me.lblSyncTime.Size = New System.Drawing.Size(202, 13)
         Me.lblSyncTime.TabIndex = 5
         Me.lblSyncTime.Text = "Never"
         '
@@ -564,7 +564,7 @@ Partial Class frmSettings
         Me.lblDefaultCR.Enabled = False
         Me.lblDefaultCR.Location = New System.Drawing.Point(56, 37)
         Me.lblDefaultCR.Name = "lblDefaultCR"
-        Me.lblDefaultCR.Size = New System.Drawing.Size(98, QBVER2004)
+        Me.lblDefaultCR.Size = New System.Drawing.Size(98, 13)
         Me.lblDefaultCR.TabIndex = 2
         Me.lblDefaultCR.Text = "Default Cost Rate:"
         Me.lblDefaultCR.TextAlign = System.Drawing.ContentAlignment.TopRight
@@ -572,9 +572,9 @@ Partial Class frmSettings
         'lblDefaultBR
         '
         Me.lblDefaultBR.BackColor = System.Drawing.Color.Transparent
-        Me.lblDefaultBR.Location = New System.Drawing.Point(48, QBVER2004)
+        Me.lblDefaultBR.Location = New System.Drawing.Point(48, 13)
         Me.lblDefaultBR.Name = "lblDefaultBR"
-        Me.lblDefaultBR.Size = New System.Drawing.Size(109, QBVER2004)
+        Me.lblDefaultBR.Size = New System.Drawing.Size(109, 13)
         Me.lblDefaultBR.TabIndex = 0
         Me.lblDefaultBR.Text = "Default Rate:"
         Me.lblDefaultBR.TextAlign = System.Drawing.ContentAlignment.TopRight
@@ -592,7 +592,7 @@ Partial Class frmSettings
         'txtDefaultBR
         '
         Me.txtDefaultBR.AcceptsReturn = True
-        Me.txtDefaultBR.Location = New System.Drawing.Point(159, QBVER2002)
+        Me.txtDefaultBR.Location = New System.Drawing.Point(159, 10)
         Me.txtDefaultBR.Name = "txtDefaultBR"
         Me.txtDefaultBR.Size = New System.Drawing.Size(46, 20)
         Me.txtDefaultBR.TabIndex = 1
@@ -602,7 +602,7 @@ Partial Class frmSettings
         '
         Me.txtCRMultiplier.AcceptsReturn = True
         Me.txtCRMultiplier.Enabled = False
-        Me.txtCRMultiplier.Location = New System.Drawing.Point(445, QBVER2002)
+        Me.txtCRMultiplier.Location = New System.Drawing.Point(445, 10)
         Me.txtCRMultiplier.Name = "txtCRMultiplier"
         Me.txtCRMultiplier.Size = New System.Drawing.Size(46, 20)
         Me.txtCRMultiplier.TabIndex = 3
@@ -611,7 +611,7 @@ Partial Class frmSettings
         'chkBillRate
         '
         Me.chkBillRate.Enabled = False
-        Me.chkBillRate.Location = New System.Drawing.Point(214, QBVER2003)
+        Me.chkBillRate.Location = New System.Drawing.Point(214, 12)
         Me.chkBillRate.Name = "chkBillRate"
         Me.chkBillRate.Size = New System.Drawing.Size(226, 17)
         Me.chkBillRate.TabIndex = 2

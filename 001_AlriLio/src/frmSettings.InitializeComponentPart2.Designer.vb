@@ -102,8 +102,8 @@ Partial Class frmSettings
         Me.Label44.BackColor = System.Drawing.Color.Transparent
         Me.Label44.Location = New System.Drawing.Point(340, 9)
         Me.Label44.Name = "Label44"
-        Me.Label44.Size = New System.Drawing.Size(22, QBVER2004)
-        Me.Label44.TabIndex = QBVER2002
+        Me.Label44.Size = New System.Drawing.Size(22, 13)
+        Me.Label44.TabIndex = 10
         Me.Label44.Text = "To"
         '
         'lblFilter4
@@ -111,7 +111,7 @@ Partial Class frmSettings
         Me.lblFilter4.BackColor = System.Drawing.Color.Transparent
         Me.lblFilter4.Location = New System.Drawing.Point(3, 9)
         Me.lblFilter4.Name = "lblFilter4"
-        Me.lblFilter4.Size = New System.Drawing.Size(97, QBVER2004)
+        Me.lblFilter4.Size = New System.Drawing.Size(97, 13)
         Me.lblFilter4.TabIndex = 7
         Me.lblFilter4.Text = "Filter 4:"
         '
@@ -285,8 +285,8 @@ Partial Class frmSettings
         Me.Label7.BackColor = System.Drawing.Color.Transparent
         Me.Label7.Location = New System.Drawing.Point(340, 9)
         Me.Label7.Name = "Label7"
-        Me.Label7.Size = New System.Drawing.Size(22, QBVER2004)
-        Me.Label7.TabIndex = QBVER2002
+        Me.Label7.Size = New System.Drawing.Size(22, 13)
+        Me.Label7.TabIndex = 10
         Me.Label7.Text = "To"
         '
         'lblFilter3
@@ -294,7 +294,7 @@ Partial Class frmSettings
         Me.lblFilter3.BackColor = System.Drawing.Color.Transparent
         Me.lblFilter3.Location = New System.Drawing.Point(3, 9)
         Me.lblFilter3.Name = "lblFilter3"
-        Me.lblFilter3.Size = New System.Drawing.Size(97, QBVER2004)
+        Me.lblFilter3.Size = New System.Drawing.Size(97, 13)
         Me.lblFilter3.TabIndex = 7
         Me.lblFilter3.Text = "Filter 3:"
         '
@@ -468,8 +468,8 @@ Partial Class frmSettings
         Me.Label6.BackColor = System.Drawing.Color.Transparent
         Me.Label6.Location = New System.Drawing.Point(340, 9)
         Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(22, QBVER2004)
-        Me.Label6.TabIndex = QBVER2002
+        Me.Label6.Size = New System.Drawing.Size(22, 13)
+        Me.Label6.TabIndex = 10
         Me.Label6.Text = "To"
         '
         'lblFilter2
@@ -477,7 +477,7 @@ Partial Class frmSettings
         Me.lblFilter2.BackColor = System.Drawing.Color.Transparent
         Me.lblFilter2.Location = New System.Drawing.Point(3, 9)
         Me.lblFilter2.Name = "lblFilter2"
-        Me.lblFilter2.Size = New System.Drawing.Size(97, QBVER2004)
+        Me.lblFilter2.Size = New System.Drawing.Size(97, 13)
         Me.lblFilter2.TabIndex = 7
         Me.lblFilter2.Text = "Filter 2:"
         '
@@ -651,8 +651,8 @@ Partial Class frmSettings
         Me.Label3.BackColor = System.Drawing.Color.Transparent
         Me.Label3.Location = New System.Drawing.Point(340, 9)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(22, QBVER2004)
-        Me.Label3.TabIndex = QBVER2002
+        Me.Label3.Size = New System.Drawing.Size(22, 13)
+        Me.Label3.TabIndex = 10
         Me.Label3.Text = "To"
         '
         'lblFilter1
@@ -660,7 +660,7 @@ Partial Class frmSettings
         Me.lblFilter1.BackColor = System.Drawing.Color.Transparent
         Me.lblFilter1.Location = New System.Drawing.Point(3, 9)
         Me.lblFilter1.Name = "lblFilter1"
-        Me.lblFilter1.Size = New System.Drawing.Size(97, QBVER2004)
+        Me.lblFilter1.Size = New System.Drawing.Size(97, 13)
         Me.lblFilter1.TabIndex = 7
         Me.lblFilter1.Text = "Filter 1:"
         '

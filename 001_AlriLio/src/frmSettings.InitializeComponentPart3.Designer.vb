@@ -111,8 +111,8 @@ Partial Class frmSettings
         Me.Label5.BackColor = System.Drawing.Color.Transparent
         Me.Label5.Location = New System.Drawing.Point(340, 9)
         Me.Label5.Name = "Label5"
-        Me.Label5.Size = New System.Drawing.Size(22, QBVER2004)
-        Me.Label5.TabIndex = QBVER2002
+        Me.Label5.Size = New System.Drawing.Size(22, 13)
+        Me.Label5.TabIndex = 10
         Me.Label5.Text = "To"
         '
         'cmbDate2a
@@ -135,7 +135,7 @@ Partial Class frmSettings
         Me.lblDate2.BackColor = System.Drawing.Color.Transparent
         Me.lblDate2.Location = New System.Drawing.Point(3, 9)
         Me.lblDate2.Name = "lblDate2"
-        Me.lblDate2.Size = New System.Drawing.Size(97, QBVER2004)
+        Me.lblDate2.Size = New System.Drawing.Size(97, 13)
         Me.lblDate2.TabIndex = 7
         Me.lblDate2.Text = "Date:"
         '
@@ -192,8 +192,8 @@ Partial Class frmSettings
         Me.Label4.BackColor = System.Drawing.Color.Transparent
         Me.Label4.Location = New System.Drawing.Point(340, 9)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(22, QBVER2004)
-        Me.Label4.TabIndex = QBVER2002
+        Me.Label4.Size = New System.Drawing.Size(22, 13)
+        Me.Label4.TabIndex = 10
         Me.Label4.Text = "To"
         '
         'cmbDate1a
@@ -216,7 +216,7 @@ Partial Class frmSettings
         Me.lblDate1.BackColor = System.Drawing.Color.Transparent
         Me.lblDate1.Location = New System.Drawing.Point(3, 9)
         Me.lblDate1.Name = "lblDate1"
-        Me.lblDate1.Size = New System.Drawing.Size(97, QBVER2004)
+        Me.lblDate1.Size = New System.Drawing.Size(97, 13)
         Me.lblDate1.TabIndex = 7
         Me.lblDate1.Text = "Last Modified:"
         '
@@ -546,7 +546,7 @@ Partial Class frmSettings
         '
         Me.Label11.BackColor = System.Drawing.Color.Transparent
         Me.Label11.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label11.Location = New System.Drawing.Point(QBVER2002, 36)
+        Me.Label11.Location = New System.Drawing.Point(10, 36)
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(475, 129)
         Me.Label11.TabIndex = 16
@@ -557,7 +557,7 @@ Partial Class frmSettings
         Me.Label12.BackColor = System.Drawing.Color.Transparent
         Me.Label12.Location = New System.Drawing.Point(6, 219)
         Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(204, QBVER2004)
+        Me.Label12.Size = New System.Drawing.Size(204, 13)
         Me.Label12.TabIndex = 15
         Me.Label12.Text = "Income Account for Expenses Invoiced"
         '
@@ -566,7 +566,7 @@ Partial Class frmSettings
         Me.Label13.BackColor = System.Drawing.Color.Transparent
         Me.Label13.Location = New System.Drawing.Point(6, 182)
         Me.Label13.Name = "Label13"
-        Me.Label13.Size = New System.Drawing.Size(204, QBVER2004)
+        Me.Label13.Size = New System.Drawing.Size(204, 13)
         Me.Label13.TabIndex = 14
         Me.Label13.Text = "Income Account for Services Invoiced"
         '
@@ -719,7 +719,7 @@ Partial Class frmSettings
         '
         Me.Label10.BackColor = System.Drawing.Color.Transparent
         Me.Label10.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label10.Location = New System.Drawing.Point(QBVER2002, 32)
+        Me.Label10.Location = New System.Drawing.Point(10, 32)
         Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(475, 83)
         Me.Label10.TabIndex = 16
@@ -730,7 +730,7 @@ Partial Class frmSettings
         Me.Label9.BackColor = System.Drawing.Color.Transparent
         Me.Label9.Location = New System.Drawing.Point(23, 175)
         Me.Label9.Name = "Label9"
-        Me.Label9.Size = New System.Drawing.Size(187, QBVER2004)
+        Me.Label9.Size = New System.Drawing.Size(187, 13)
         Me.Label9.TabIndex = 15
         Me.Label9.Text = "Default Account for Expense Items:"
         '
@@ -739,7 +739,7 @@ Partial Class frmSettings
         Me.Label8.BackColor = System.Drawing.Color.Transparent
         Me.Label8.Location = New System.Drawing.Point(23, 138)
         Me.Label8.Name = "Label8"
-        Me.Label8.Size = New System.Drawing.Size(187, QBVER2004)
+        Me.Label8.Size = New System.Drawing.Size(187, 13)
         Me.Label8.TabIndex = 14
         Me.Label8.Text = "Default Account for Service Items:"
         '

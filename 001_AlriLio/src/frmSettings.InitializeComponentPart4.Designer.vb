@@ -204,7 +204,7 @@ Partial Class frmSettings
         Me.Label16.ForeColor = System.Drawing.Color.RoyalBlue
         Me.Label16.Location = New System.Drawing.Point(241, 322)
         Me.Label16.Name = "Label16"
-        Me.Label16.Size = New System.Drawing.Size(266, QBVER2004)
+        Me.Label16.Size = New System.Drawing.Size(266, 13)
         Me.Label16.TabIndex = 18
         Me.Label16.Text = "Expense Account for Services Invoiced"
         '
@@ -215,7 +215,7 @@ Partial Class frmSettings
         Me.Label15.ForeColor = System.Drawing.Color.RoyalBlue
         Me.Label15.Location = New System.Drawing.Point(238, 220)
         Me.Label15.Name = "Label15"
-        Me.Label15.Size = New System.Drawing.Size(269, QBVER2004)
+        Me.Label15.Size = New System.Drawing.Size(269, 13)
         Me.Label15.TabIndex = 17
         Me.Label15.Text = "Income Account for Services Invoiced"
         '
@@ -248,7 +248,7 @@ Partial Class frmSettings
         Me.grdActivity.DisplayLayout.Override.RowSelectors = Infragistics.Win.DefaultableBoolean.[True]
         Me.grdActivity.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
         Me.grdActivity.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
-        Me.grdActivity.Location = New System.Drawing.Point(7, QBVER2003)
+        Me.grdActivity.Location = New System.Drawing.Point(7, 12)
         Me.grdActivity.Name = "grdActivity"
         Me.grdActivity.Size = New System.Drawing.Size(214, 564)
         Me.grdActivity.TabIndex = 0
@@ -402,7 +402,7 @@ Partial Class frmSettings
         Me.Label18.ForeColor = System.Drawing.Color.RoyalBlue
         Me.Label18.Location = New System.Drawing.Point(241, 322)
         Me.Label18.Name = "Label18"
-        Me.Label18.Size = New System.Drawing.Size(266, QBVER2004)
+        Me.Label18.Size = New System.Drawing.Size(266, 13)
         Me.Label18.TabIndex = 22
         Me.Label18.Text = "Expense Account for Services Invoiced"
         '
@@ -413,7 +413,7 @@ Partial Class frmSettings
         Me.Label19.ForeColor = System.Drawing.Color.RoyalBlue
         Me.Label19.Location = New System.Drawing.Point(238, 222)
         Me.Label19.Name = "Label19"
-        Me.Label19.Size = New System.Drawing.Size(269, QBVER2004)
+        Me.Label19.Size = New System.Drawing.Size(269, 13)
         Me.Label19.TabIndex = 21
         Me.Label19.Text = "Income Account for Services Invoiced"
         '
@@ -446,7 +446,7 @@ Partial Class frmSettings
         Me.grdExpCode.DisplayLayout.Override.RowSelectors = Infragistics.Win.DefaultableBoolean.[True]
         Me.grdExpCode.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
         Me.grdExpCode.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
-        Me.grdExpCode.Location = New System.Drawing.Point(7, QBVER2003)
+        Me.grdExpCode.Location = New System.Drawing.Point(7, 12)
         Me.grdExpCode.Name = "grdExpCode"
         Me.grdExpCode.Size = New System.Drawing.Size(214, 564)
         Me.grdExpCode.TabIndex = 0
@@ -592,7 +592,7 @@ Partial Class frmSettings
         Me.Label22.ForeColor = System.Drawing.Color.RoyalBlue
         Me.Label22.Location = New System.Drawing.Point(16, 20)
         Me.Label22.Name = "Label22"
-        Me.Label22.Size = New System.Drawing.Size(466, QBVER2004)
+        Me.Label22.Size = New System.Drawing.Size(466, 13)
         Me.Label22.TabIndex = 6
         Me.Label22.Text = "Do NOT send Time and Expense details for these invoice types:"
         '

@@ -253,7 +253,7 @@ Partial Class frmSettings
         Me.lblInvExpAccount.ForeColor = System.Drawing.Color.RoyalBlue
         Me.lblInvExpAccount.Location = New System.Drawing.Point(18, 121)
         Me.lblInvExpAccount.Name = "lblInvExpAccount"
-        Me.lblInvExpAccount.Size = New System.Drawing.Size(181, QBVER2004)
+        Me.lblInvExpAccount.Size = New System.Drawing.Size(181, 13)
         Me.lblInvExpAccount.TabIndex = 26
         Me.lblInvExpAccount.Text = "Expense Account"
         '
@@ -263,7 +263,7 @@ Partial Class frmSettings
         Me.Label21.ForeColor = System.Drawing.Color.RoyalBlue
         Me.Label21.Location = New System.Drawing.Point(15, 44)
         Me.Label21.Name = "Label21"
-        Me.Label21.Size = New System.Drawing.Size(187, QBVER2004)
+        Me.Label21.Size = New System.Drawing.Size(187, 13)
         Me.Label21.TabIndex = 25
         Me.Label21.Text = "Income Account"
         '
@@ -474,7 +474,7 @@ Partial Class frmSettings
         Me.lblFlag3.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblFlag3.Location = New System.Drawing.Point(17, 269)
         Me.lblFlag3.Name = "lblFlag3"
-        Me.lblFlag3.Size = New System.Drawing.Size(179, QBVER2004)
+        Me.lblFlag3.Size = New System.Drawing.Size(179, 13)
         Me.lblFlag3.TabIndex = 53
         Me.lblFlag3.Text = "Flag 3"
         Me.lblFlag3.Visible = False
@@ -485,7 +485,7 @@ Partial Class frmSettings
         Me.lblFlag2.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblFlag2.Location = New System.Drawing.Point(17, 241)
         Me.lblFlag2.Name = "lblFlag2"
-        Me.lblFlag2.Size = New System.Drawing.Size(179, QBVER2004)
+        Me.lblFlag2.Size = New System.Drawing.Size(179, 13)
         Me.lblFlag2.TabIndex = 52
         Me.lblFlag2.Text = "Flag 2"
         Me.lblFlag2.Visible = False
@@ -552,7 +552,7 @@ Partial Class frmSettings
         Me.cmbPayrollItems11.Location = New System.Drawing.Point(202, 264)
         Me.cmbPayrollItems11.Name = "cmbPayrollItems11"
         Me.cmbPayrollItems11.Size = New System.Drawing.Size(188, 22)
-        Me.cmbPayrollItems11.TabIndex = QBVER2002
+        Me.cmbPayrollItems11.TabIndex = 10
         Me.cmbPayrollItems11.Visible = False
         '
         'cmbPayrollItems10

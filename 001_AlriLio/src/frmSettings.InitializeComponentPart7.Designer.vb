@@ -86,7 +86,7 @@ Partial Class frmSettings
         Me.cmbPayrollItems1.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
         Me.cmbPayrollItems1.DisplayLayout.ViewStyleBand = Infragistics.Win.UltraWinGrid.ViewStyleBand.OutlookGroupBy
         Me.cmbPayrollItems1.DisplayStyle = Infragistics.Win.EmbeddableElementDisplayStyle.Office2007
-        Me.cmbPayrollItems1.Location = New System.Drawing.Point(202, QBVER2003)
+        Me.cmbPayrollItems1.Location = New System.Drawing.Point(202, 12)
         Me.cmbPayrollItems1.Name = "cmbPayrollItems1"
         Me.cmbPayrollItems1.Size = New System.Drawing.Size(188, 22)
         Me.cmbPayrollItems1.TabIndex = 0
@@ -97,7 +97,7 @@ Partial Class frmSettings
         Me.lblFlag1.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblFlag1.Location = New System.Drawing.Point(17, 213)
         Me.lblFlag1.Name = "lblFlag1"
-        Me.lblFlag1.Size = New System.Drawing.Size(179, QBVER2004)
+        Me.lblFlag1.Size = New System.Drawing.Size(179, 13)
         Me.lblFlag1.TabIndex = 48
         Me.lblFlag1.Text = "Flag 1"
         Me.lblFlag1.Visible = False
@@ -108,7 +108,7 @@ Partial Class frmSettings
         Me.Label31.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label31.Location = New System.Drawing.Point(17, 185)
         Me.Label31.Name = "Label31"
-        Me.Label31.Size = New System.Drawing.Size(292, QBVER2004)
+        Me.Label31.Size = New System.Drawing.Size(292, 13)
         Me.Label31.TabIndex = 47
         Me.Label31.Text = "Holiday"
         Me.Label31.Visible = False
@@ -119,7 +119,7 @@ Partial Class frmSettings
         Me.Label30.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label30.Location = New System.Drawing.Point(17, 157)
         Me.Label30.Name = "Label30"
-        Me.Label30.Size = New System.Drawing.Size(292, QBVER2004)
+        Me.Label30.Size = New System.Drawing.Size(292, 13)
         Me.Label30.TabIndex = 46
         Me.Label30.Text = "Sick"
         Me.Label30.Visible = False
@@ -130,7 +130,7 @@ Partial Class frmSettings
         Me.Label29.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label29.Location = New System.Drawing.Point(17, 129)
         Me.Label29.Name = "Label29"
-        Me.Label29.Size = New System.Drawing.Size(292, QBVER2004)
+        Me.Label29.Size = New System.Drawing.Size(292, 13)
         Me.Label29.TabIndex = 45
         Me.Label29.Text = "Vacation"
         Me.Label29.Visible = False
@@ -141,7 +141,7 @@ Partial Class frmSettings
         Me.Label28.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label28.Location = New System.Drawing.Point(17, 101)
         Me.Label28.Name = "Label28"
-        Me.Label28.Size = New System.Drawing.Size(292, QBVER2004)
+        Me.Label28.Size = New System.Drawing.Size(292, 13)
         Me.Label28.TabIndex = 44
         Me.Label28.Text = "Non-Chargeable Additional Time"
         Me.Label28.Visible = False
@@ -152,7 +152,7 @@ Partial Class frmSettings
         Me.Label27.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label27.Location = New System.Drawing.Point(17, 73)
         Me.Label27.Name = "Label27"
-        Me.Label27.Size = New System.Drawing.Size(292, QBVER2004)
+        Me.Label27.Size = New System.Drawing.Size(292, 13)
         Me.Label27.TabIndex = 43
         Me.Label27.Text = "Chargeable Additional Time"
         Me.Label27.Visible = False
@@ -163,7 +163,7 @@ Partial Class frmSettings
         Me.Label26.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label26.Location = New System.Drawing.Point(17, 45)
         Me.Label26.Name = "Label26"
-        Me.Label26.Size = New System.Drawing.Size(292, QBVER2004)
+        Me.Label26.Size = New System.Drawing.Size(292, 13)
         Me.Label26.TabIndex = 42
         Me.Label26.Text = "Non-Chargeable Time"
         '
@@ -173,7 +173,7 @@ Partial Class frmSettings
         Me.Label25.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label25.Location = New System.Drawing.Point(17, 17)
         Me.Label25.Name = "Label25"
-        Me.Label25.Size = New System.Drawing.Size(292, QBVER2004)
+        Me.Label25.Size = New System.Drawing.Size(292, 13)
         Me.Label25.TabIndex = 41
         Me.Label25.Text = "Chargeable Time"
         '
@@ -358,7 +358,7 @@ Partial Class frmSettings
         Me.Label23.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label23.Location = New System.Drawing.Point(28, 59)
         Me.Label23.Name = "Label23"
-        Me.Label23.Size = New System.Drawing.Size(156, QBVER2004)
+        Me.Label23.Size = New System.Drawing.Size(156, 13)
         Me.Label23.TabIndex = 30
         Me.Label23.Text = "Payroll Expense Account"
         '
@@ -368,7 +368,7 @@ Partial Class frmSettings
         Me.Label24.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label24.Location = New System.Drawing.Point(28, 31)
         Me.Label24.Name = "Label24"
-        Me.Label24.Size = New System.Drawing.Size(156, QBVER2004)
+        Me.Label24.Size = New System.Drawing.Size(156, 13)
         Me.Label24.TabIndex = 29
         Me.Label24.Text = "Default Payroll Item"
         '
@@ -408,7 +408,7 @@ Partial Class frmSettings
         Me.lblItemClass.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblItemClass.Location = New System.Drawing.Point(6, 260)
         Me.lblItemClass.Name = "lblItemClass"
-        Me.lblItemClass.Size = New System.Drawing.Size(496, QBVER2004)
+        Me.lblItemClass.Size = New System.Drawing.Size(496, 13)
         Me.lblItemClass.TabIndex = 43
         '
         'cmbClassIG
@@ -501,7 +501,7 @@ Partial Class frmSettings
         Me.Label33.ForeColor = System.Drawing.Color.RoyalBlue
         Me.Label33.Location = New System.Drawing.Point(15, 187)
         Me.Label33.Name = "Label33"
-        Me.Label33.Size = New System.Drawing.Size(187, QBVER2004)
+        Me.Label33.Size = New System.Drawing.Size(187, 13)
         Me.Label33.TabIndex = 22
         Me.Label33.Text = "Class"
         '
@@ -516,7 +516,7 @@ Partial Class frmSettings
         '
         'Label35
         '
-        Me.Label35.Location = New System.Drawing.Point(QBVER2004, 42)
+        Me.Label35.Location = New System.Drawing.Point(13, 42)
         Me.Label35.Name = "Label35"
         Me.Label35.Size = New System.Drawing.Size(229, 87)
         Me.Label35.TabIndex = 24
@@ -638,7 +638,7 @@ Partial Class frmSettings
         Me.lblProjectClass.ForeColor = System.Drawing.SystemColors.ControlText
         Me.lblProjectClass.Location = New System.Drawing.Point(6, 245)
         Me.lblProjectClass.Name = "lblProjectClass"
-        Me.lblProjectClass.Size = New System.Drawing.Size(247, QBVER2004)
+        Me.lblProjectClass.Size = New System.Drawing.Size(247, 13)
         Me.lblProjectClass.TabIndex = 43
         '
         'optClassProject

@@ -102,7 +102,7 @@ Partial Class frmSettings
         Me.cmdAssignProjects.TabIndex = 2
         Me.cmdAssignProjects.Text = "&Assign"
         Me.cmdAssignProjects.UseVisualStyleBackColor = True
-        Me.Label34.Location = New System.Drawing.Point(QBVER2004, 40)
+        Me.Label34.Location = New System.Drawing.Point(13, 40)
         Me.Label34.Name = "Label34"
         Me.Label34.Size = New System.Drawing.Size(229, 84)
         Me.Label34.TabIndex = 22
@@ -172,7 +172,7 @@ Partial Class frmSettings
         Me.Label1.ForeColor = System.Drawing.Color.RoyalBlue
         Me.Label1.Location = New System.Drawing.Point(14, 174)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(187, QBVER2004)
+        Me.Label1.Size = New System.Drawing.Size(187, 13)
         Me.Label1.TabIndex = 20
         Me.Label1.Text = "Class"
         Me.grdProjects.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
@@ -206,7 +206,7 @@ Partial Class frmSettings
         Me.GroupBox10.Controls.Add(Me.GroupBox11)
         Me.GroupBox10.Controls.Add(Me.optPAPG)
         Me.GroupBox10.Controls.Add(Me.optPAProject)
-        Me.GroupBox10.Location = New System.Drawing.Point(QBVER2003, 9)
+        Me.GroupBox10.Location = New System.Drawing.Point(12, 9)
         Me.GroupBox10.Name = "GroupBox10"
         Me.GroupBox10.Size = New System.Drawing.Size(495, 545)
         Me.GroupBox10.TabIndex = 2
@@ -214,9 +214,9 @@ Partial Class frmSettings
         Me.GroupBox10.Text = "Invoice Item Account Assignment by Project"
         Me.lblPACurrentAssignment.BackColor = System.Drawing.Color.Transparent
         Me.lblPACurrentAssignment.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.lblPACurrentAssignment.Location = New System.Drawing.Point(QBVER2003, 80)
+        Me.lblPACurrentAssignment.Location = New System.Drawing.Point(12, 80)
         Me.lblPACurrentAssignment.Name = "lblPACurrentAssignment"
-        Me.lblPACurrentAssignment.Size = New System.Drawing.Size(475, QBVER2004)
+        Me.lblPACurrentAssignment.Size = New System.Drawing.Size(475, 13)
         Me.lblPACurrentAssignment.TabIndex = 42
         Me.lblPACurrentAssignment.Text = "Currently Assigned:"
         Me.lblPACurrentAssignment.Visible = False
@@ -380,7 +380,7 @@ Partial Class frmSettings
         Me.Label45.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label45.Location = New System.Drawing.Point(22, 359)
         Me.Label45.Name = "Label45"
-        Me.Label45.Size = New System.Drawing.Size(156, QBVER2004)
+        Me.Label45.Size = New System.Drawing.Size(156, 13)
         Me.Label45.TabIndex = 60
         Me.Label45.Text = "Fixed Fee for Cost Plus"
         Me.cmbPAItem12.AllowNull = Infragistics.Win.DefaultableBoolean.[False]
@@ -450,7 +450,7 @@ Partial Class frmSettings
         Me.Label32.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label32.Location = New System.Drawing.Point(22, 328)
         Me.Label32.Name = "Label32"
-        Me.Label32.Size = New System.Drawing.Size(156, QBVER2004)
+        Me.Label32.Size = New System.Drawing.Size(156, 13)
         Me.Label32.TabIndex = 58
         Me.Label32.Text = "Late Fee"
         Me.cmbPAItem11.AllowNull = Infragistics.Win.DefaultableBoolean.[False]

@@ -161,7 +161,7 @@ Partial Class frmSettings
         Me.cmbPAItem9.Location = New System.Drawing.Point(184, 261)
         Me.cmbPAItem9.Name = "cmbPAItem9"
         Me.cmbPAItem9.Size = New System.Drawing.Size(199, 22)
-        Me.cmbPAItem9.TabIndex = QBVER2002
+        Me.cmbPAItem9.TabIndex = 10
         '
         'Label46
         '
@@ -169,7 +169,7 @@ Partial Class frmSettings
         Me.Label46.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label46.Location = New System.Drawing.Point(22, 297)
         Me.Label46.Name = "Label46"
-        Me.Label46.Size = New System.Drawing.Size(156, QBVER2004)
+        Me.Label46.Size = New System.Drawing.Size(156, 13)
         Me.Label46.TabIndex = 54
         Me.Label46.Text = "Invoice Amount Paid"
         '
@@ -179,7 +179,7 @@ Partial Class frmSettings
         Me.Label47.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label47.Location = New System.Drawing.Point(22, 266)
         Me.Label47.Name = "Label47"
-        Me.Label47.Size = New System.Drawing.Size(156, QBVER2004)
+        Me.Label47.Size = New System.Drawing.Size(156, 13)
         Me.Label47.TabIndex = 53
         Me.Label47.Text = "Invoice Misc Amount"
         '
@@ -188,7 +188,7 @@ Partial Class frmSettings
         Me.cmdPAAdd.Location = New System.Drawing.Point(410, 19)
         Me.cmdPAAdd.Name = "cmdPAAdd"
         Me.cmdPAAdd.Size = New System.Drawing.Size(65, 26)
-        Me.cmdPAAdd.TabIndex = QBVER2003
+        Me.cmdPAAdd.TabIndex = 12
         Me.cmdPAAdd.Text = "&Add"
         Me.cmdPAAdd.UseVisualStyleBackColor = True
         '

@@ -77,7 +77,7 @@ Partial Public Class frmSettings
                 ' All gf_FloodCombo calls run inside this Select, so each list is filled before
                 ' gp_GetValues loads the saved settings at the end. Keep that order. Time Entries
                 ' fills slots 1, 2 and 3, the three filter frames it shows.
-                gf_FloodCombo("BQ", 1, 3)
+                gf_FloodCombo("BQ", 1, BQTable.Employee)
                 ' Cases that do not assign fi_ListIndex keep the value left by the previously
                 ' selected item.
                 fi_ListIndex = 0
@@ -94,7 +94,7 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Send Client Data"
                 lblSync.Text = "Last Client Sync on:"
-                gf_FloodCombo("BQ", 1, 2)
+                gf_FloodCombo("BQ", 1, BQTable.Client)
                 fi_ListIndex = 1
                 fs_SectionName = "QBSEND_"
                 chkActiveOnly.Visible = True
@@ -108,7 +108,7 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Send Project Data"
                 lblSync.Text = "Last Project Sync on:"
-                gf_FloodCombo("BQ", 1, 1)
+                gf_FloodCombo("BQ", 1, BQTable.Project)
                 fi_ListIndex = 2
                 fs_SectionName = "QBSEND_"
                 chkActiveOnly.Visible = True
@@ -120,7 +120,7 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Send Job Codes"
                 lblSync.Text = "Last Job Code Sync on:"
-                gf_FloodCombo("BQ", 1, 4)
+                gf_FloodCombo("BQ", 1, BQTable.Activity)
                 fi_ListIndex = 3
                 fs_SectionName = "QBSEND_"
                 chkActiveOnly.Visible = True
@@ -134,7 +134,7 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Send Account Codes"
                 lblSync.Text = "Last Account Code Sync on:"
-                gf_FloodCombo("BQ", 1, 5)
+                gf_FloodCombo("BQ", 1, BQTable.Expense)
                 fi_ListIndex = 4
                 fs_SectionName = "QBSEND_"
                 chkActiveOnly.Visible = True
@@ -152,9 +152,9 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Send Time Data"
                 lblSync.Text = "Last Time Entry Sync on:"
-                gf_FloodCombo("BQ", 1, 3)
-                gf_FloodCombo("BQ", 2, 1)
-                gf_FloodCombo("BQ", 3, 4)
+                gf_FloodCombo("BQ", 1, BQTable.Employee)
+                gf_FloodCombo("BQ", 2, BQTable.Project)
+                gf_FloodCombo("BQ", 3, BQTable.Activity)
                 fi_ListIndex = 5
                 fs_SectionName = "QBSEND_"
                 chkActiveOnly.Visible = False
@@ -170,8 +170,8 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Send Invoices"
                 lblSync.Text = "Last Invoice Sync on:"
-                gf_FloodCombo("BQ", 1, 1)
-                gf_FloodCombo("BQ", 2, 2)
+                gf_FloodCombo("BQ", 1, BQTable.Project)
+                gf_FloodCombo("BQ", 2, BQTable.Client)
                 fi_ListIndex = 6
                 fs_SectionName = "QBSEND_"
                 chkActiveOnly.Visible = False
@@ -191,7 +191,7 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Send Payments"
                 lblSync.Text = "Last Payment Sync on:"
-                gf_FloodCombo("BQ", 1, 2)
+                gf_FloodCombo("BQ", 1, BQTable.Client)
                 fi_ListIndex = 7
                 fs_SectionName = "QBSEND_"
                 chkActiveOnly.Visible = False
@@ -203,7 +203,7 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Send Vendors Data"
                 lblSync.Text = "Last Vendor Sync on:"
-                gf_FloodCombo("BQ", 1, 11)
+                gf_FloodCombo("BQ", 1, BQTable.Vendor)
                 fi_ListIndex = 8
                 fs_SectionName = "QBSEND_"
                 chkActiveOnly.Visible = True
@@ -233,7 +233,7 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Send Vendors Bills"
                 lblSync.Text = "Last Vendor Bill Sync on:"
-                gf_FloodCombo("BQ", 1, 11)
+                gf_FloodCombo("BQ", 1, BQTable.Vendor)
                 fs_SectionName = "QBSEND_"
                 chkActiveOnly.Visible = True
                 chkMapReftoRef.Visible = True
@@ -245,9 +245,7 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Send Chart of Accounts"
                 lblSync.Text = "Last Chart of Account Sync on:"
-                ' QBVER2003 is passed for its value, 12. Accounts(QB) does the same on the "QB"
-                ' side.
-                gf_FloodCombo("BQ", 1, QBVER2003)
+                gf_FloodCombo("BQ", 1, BQTable.Accounts)
                 fs_SectionName = "QBSEND_"
                 chkActiveOnly.Visible = True
                 chkSkiponRealtime.Visible = False
@@ -263,7 +261,7 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Get Employee Data"
                 lblSync.Text = "Last Employee Sync on:"
-                gf_FloodCombo("QB", 1, 1)
+                gf_FloodCombo("QB", 1, QBTable.Employee)
                 fi_ListIndex = 0
                 fs_SectionName = "QBGET_"
                 chkActiveOnly.Visible = True
@@ -275,7 +273,7 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Get Vendor Data"
                 lblSync.Text = "Last Vendor Sync on:"
-                gf_FloodCombo("QB", 1, 11)
+                gf_FloodCombo("QB", 1, QBTable.Vendor)
                 fi_ListIndex = 1
                 fs_SectionName = "QBGET_"
                 chkActiveOnly.Visible = True
@@ -287,7 +285,7 @@ Partial Public Class frmSettings
                 frameFilter2.Visible = False
                 frameFilter3.Visible = False
                 frameFilter4.Visible = False
-                gf_FloodCombo("QB", 1, 2)
+                gf_FloodCombo("QB", 1, QBTable.Customer)
                 fi_ListIndex = 2
                 fs_SectionName = "QBGET_"
                 chkActiveOnly.Visible = True
@@ -300,7 +298,7 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Get Job Data"
                 lblSync.Text = "Last Jobs Sync on:"
-                gf_FloodCombo("QB", 1, 3)
+                gf_FloodCombo("QB", 1, QBTable.Jobs)
                 fi_ListIndex = 3
                 fs_SectionName = "QBGET_"
                 chkActiveOnly.Visible = True
@@ -313,7 +311,7 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Get Activity Data"
                 lblSync.Text = "Last Activity Sync on:"
-                gf_FloodCombo("QB", 1, 6)
+                gf_FloodCombo("QB", 1, QBTable.Service_Items)
                 fi_ListIndex = 4
                 fs_SectionName = "QBGET_"
                 chkActiveOnly.Visible = True
@@ -326,7 +324,7 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Get Expense Codes"
                 lblSync.Text = "Last Exp Code Sync on:"
-                gf_FloodCombo("QB", 1, 7)
+                gf_FloodCombo("QB", 1, QBTable.Expense_Codes)
                 fi_ListIndex = 5
                 fs_SectionName = "QBGET_"
                 chkActiveOnly.Visible = True
@@ -343,7 +341,7 @@ Partial Public Class frmSettings
                 chkActiveOnly.Visible = False
                 ' This is the only "QBGET_" item whose filter list is filled from the "BQ" side,
                 ' and its filter frames stay hidden.
-                gf_FloodCombo("BQ", 1, 13)
+                gf_FloodCombo("BQ", 1, BQTable.ExpenseLog)
                 lblConTypes.Size = New System.Drawing.Size(482, 28)
                 lblConTypes.Text = "By default expense entries associated with a vendor will be recorded against the Project Leader or Principal or Orginator. If you want to override the behavior, Please select your choice."
                 lblConTypes.Left = chkIgnoreLastSync.Left + 3
@@ -413,7 +411,7 @@ Partial Public Class frmSettings
                 frameFilter4.Visible = False
                 chkSkip.Text = "&Do not Get Chart of Accounts"
                 lblSync.Text = "Last Chart of Accounts Sync on:"
-                gf_FloodCombo("QB", 1, QBVER2003)
+                gf_FloodCombo("QB", 1, QBTable.Accounts)
                 fi_ListIndex = 9
                 fs_SectionName = "QBGET_"
                 chkActiveOnly.Visible = True

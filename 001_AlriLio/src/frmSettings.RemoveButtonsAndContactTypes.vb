@@ -180,7 +180,7 @@ ErrHandler:
     End Sub
 
     Private Sub cmbClassPG_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles cmbClassPG.InitializeLayout, cmbClassIG.InitializeLayout
-        gp_SetColorScheme(sender, False, False, False, False, QBVER2002, 0)
+        gp_SetColorScheme(sender, False, False, False, False, 10, 0)
     End Sub
 
     Private Sub cmbClassIG_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles cmbClassIG.LostFocus
@@ -258,7 +258,7 @@ ErrHandler:
     End Sub
 
     Private Sub grdConType_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles grdConType.InitializeLayout
-        gp_SetColorScheme(sender, True, False, False, True, QBVER2002, 0)
+        gp_SetColorScheme(sender, True, False, False, True, 10, 0)
 
         ' The hidden id column is still read when the drop-down closes. Sel is placed first and
         ' kept editable so it can be ticked.
@@ -266,7 +266,7 @@ ErrHandler:
 
             .Columns("vl_values_id").Hidden = True
             .Columns("Sel").Style = Infragistics.Win.UltraWinGrid.ColumnStyle.CheckBox
-            .Columns("sel").Width = QBVER2002
+            .Columns("sel").Width = 10
             .Columns("sel").Header.VisiblePosition = 0
             .Columns("Sel").CellActivation = Activation.AllowEdit
 
@@ -303,7 +303,7 @@ ErrHandler:
         gf_WriteSettings("GENERAL", "VENDORCONTYPE", ls_ConTypes)
         ' Runs after the setting is written, so the vendor list is rebuilt once the new choice is
         ' stored.
-        gf_FloodCombo("BQ", BQTable.Project, QBTable.Vendor)
+        gf_FloodCombo("BQ", 1, BQTable.Vendor)
 
     End Sub
 

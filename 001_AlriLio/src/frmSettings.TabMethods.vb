@@ -91,7 +91,7 @@ Partial Public Class frmSettings
     Private Sub cmbFilter1a_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles cmbFilter1a.InitializeLayout, cmbFilter3b.InitializeLayout, cmbFilter3a.InitializeLayout, cmbFilter2b.InitializeLayout, cmbFilter2a.InitializeLayout, cmbFilter1b.InitializeLayout
         Try
             'set the color scheme
-            gp_SetColorScheme(sender, False, False, False, False, QBVER2002, 0)
+            gp_SetColorScheme(sender, False, False, False, False, 10, 0)
         Catch ex As Exception
         End Try
     End Sub

@@ -508,7 +508,7 @@ Main02_cmdPAAdd_click_Event_Error:
 		
 		
 		' The loop index is both the LineItemType and the number of the cmbPAItem combo it reads.
-		For indx = 1 To QBVER2003
+		For indx = 1 To 12
 			
 			
 			If pProjectID <> "" Then
