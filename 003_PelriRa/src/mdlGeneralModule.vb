@@ -138,8 +138,8 @@ Module mdlGeneralModule
     Public Sub gp_DeleteKeys(ByVal AppCode As String, ByVal FormName As String)
         'Here You can Check Code for recursive Key Delete
 
-        Dim RegMyParent As Microsoft.Win32.RegistryKey
-        Dim RegVar As Microsoft.Win32.RegistryKey
+        Dim RegSectionKey As Microsoft.Win32.RegistryKey
+        Dim RegParentKey As Microsoft.Win32.RegistryKey
         Dim MyParent As String
         Dim Section As String
         Dim MyParam As String
@@ -147,20 +147,20 @@ Module mdlGeneralModule
         MyParent = "SOFTWARE\BRINOMEX\" + AppCode
         Section = "SOFTWARE\BRINOMEX\" + AppCode + "\" + FormName
         MyParam = Trim(FormName)
-        RegVar = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(MyParent, True)
+        RegParentKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(MyParent, True)
         ' The section is opened only to check that it exists; the delete goes through the parent
         ' key and removes the whole subtree.
-        RegMyParent = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Section, True)
-        If Not RegMyParent Is Nothing Then
-            RegMyParent.Close()
-            RegVar.DeleteSubKeyTree(MyParam)
-            RegVar.Close()
-            RegVar = Nothing
+        RegSectionKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Section, True)
+        If Not RegSectionKey Is Nothing Then
+            RegSectionKey.Close()
+            RegParentKey.DeleteSubKeyTree(MyParam)
+            RegParentKey.Close()
+            RegParentKey = Nothing
 
-        ElseIf Not RegVar Is Nothing Then
-            RegVar.Close()
+        ElseIf Not RegParentKey Is Nothing Then
+            RegParentKey.Close()
         End If
-        RegMyParent = Nothing
+        RegSectionKey = Nothing
 
     End Sub
 
