@@ -120,7 +120,6 @@ Partial Public Class frmSettings
             m_blnErrOccured = True
             gp_ExceptionHandler(ex, False)
         Finally
-            'REM Bug # 8104
             blnIsLoading = False    'In some cases form is made visible later in the code in this form thus when this line was executed for the first time it had no effect
         End Try
 

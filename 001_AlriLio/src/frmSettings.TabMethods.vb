@@ -346,7 +346,7 @@ Partial Public Class frmSettings
             cmbClassProjects.DisplayLayout.Bands(0).Columns("QBClassID").Hidden = True
             cmbClassItems.DisplayLayout.Bands(0).Columns("QBClassID").Hidden = True
         Catch ex As Exception
-            System.Windows.Forms.MessageBox.Show(ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -421,7 +421,7 @@ Partial Public Class frmSettings
             cmbClassProjects.DisplayLayout.Bands(0).Columns("QBClassID").Hidden = True
             cmbClassItems.DisplayLayout.Bands(0).Columns("QBClassID").Hidden = True
         Catch ex As Exception
-            System.Windows.Forms.MessageBox.Show(ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
