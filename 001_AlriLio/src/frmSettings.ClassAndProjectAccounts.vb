@@ -12,12 +12,12 @@ Partial Public Class frmSettings
 
 #Region "FORM EVENTS"
     Private Sub grdProjects_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles grdProjects.InitializeLayout, grdItems.InitializeLayout
-        gp_SetColorScheme(sender, True, False, False, False, QBVer2002, 0)
+        gp_SetColorScheme(sender, True, False, False, False, 10, 0)
         ' Extended selection lets the assign buttons update several selected rows in one click.
         sender.DisplayLayout.Override.SelectTypeRow = SelectType.Extended
     End Sub
     Private Sub cmbClassProjects_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles cmbClassItems.InitializeLayout, cmbClassProjects.InitializeLayout
-        gp_SetColorScheme(sender, False, False, False, False, QBVer2002, 0)
+        gp_SetColorScheme(sender, False, False, False, False, 10, 0)
         sender.DropDownWidth = sender.Width
         sender.DisplayLayout.Bands(0).Columns(0).Width = sender.Width - 3
     End Sub
@@ -331,7 +331,7 @@ cmbPAProject_Closeup_Event:
         fp_RefreshProjectAccountCombos(sender.name)
     End Sub
     Private Sub cmbPAItem1_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles cmbPAItem10.InitializeLayout, cmbPAItem9.InitializeLayout, cmbPAItem8.InitializeLayout, cmbPAItem7.InitializeLayout, cmbPAItem6.InitializeLayout, cmbPAItem5.InitializeLayout, cmbPAItem4.InitializeLayout, cmbPAItem3.InitializeLayout, cmbPAItem2.InitializeLayout, cmbPAItem1.InitializeLayout, cmbPAItem11.InitializeLayout, cmbPAItem12.InitializeLayout
-        gp_SetColorScheme(sender, False, False, False, False, QBVer2002, 0)
+        gp_SetColorScheme(sender, False, False, False, False, 10, 0)
         Try
             ' The Try covers a combo whose layout has no band or column yet.
             CType(sender, UltraCombo).DisplayLayout.Bands(0).Columns(0).Hidden = True
@@ -339,7 +339,7 @@ cmbPAProject_Closeup_Event:
         End Try
     End Sub
     Private Sub cmbPAProject_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles cmbPAPG.InitializeLayout, cmbPAProject.InitializeLayout
-        gp_SetColorScheme(sender, False, False, False, False, QBVer2002, 0)
+        gp_SetColorScheme(sender, False, False, False, False, 10, 0)
     End Sub
     Private Sub optEmp_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optEmp.CheckedChanged
         If optEmp.Checked = True Then
