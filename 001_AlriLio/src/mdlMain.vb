@@ -414,7 +414,7 @@ Module mdlMain
             sMajor = Diagnostics.FileVersionInfo.GetVersionInfo(Reflection.Assembly.GetExecutingAssembly.Location).FileMajorPart
             sMinor = Diagnostics.FileVersionInfo.GetVersionInfo(Reflection.Assembly.GetExecutingAssembly.Location).FileMinorPart
             sBuild = Diagnostics.FileVersionInfo.GetVersionInfo(Reflection.Assembly.GetExecutingAssembly.Location).FileBuildPart
-            If CInt(sReleaseMajor) > CInt(sMajor) OrElse (CInt(sReleaseMajor) = CInt(sMajor) AndAlso (CInt(sReleaseMinor) > CInt(sMinor) OrElse (CInt(sReleaseMinor) = CInt(sMinor) AndAlso CInt(sReleaseBuild) > CInt(sBuild)))) Then
+            If New Version(CInt(sReleaseMajor), CInt(sReleaseMinor), CInt(sReleaseBuild)) > New Version(CInt(sMajor), CInt(sMinor), CInt(sBuild)) Then
                 'there is a new version
                 If sError <> "1" Then
                     VA_Doc = ""
