@@ -249,11 +249,14 @@ INSERT INTO transaction_table (trans_id, transaction_date, amount, contact_id, p
 
     <Fact>
     Public Sub UnlinkReturnsTheSelectedMatchedRecords()
+        ' The communications of the client's billing address carry its link too.
+        Sql("INSERT INTO communications (address_id, QBLinkID) SELECT address_id, '80000042-1104537600' FROM address WHERE contact_id = 'cc2'")
         RunScreen(Sub()
                       Load("Clients")
                       SelectRow("grdLinked", "Company", "Kent School District")
                       Click("UnLink")
                       Assert.Equal("", Sql("SELECT QBLinkID FROM contact WHERE contact_id = 'cc2'"))
+                      Assert.Equal("", Sql("SELECT QBLinkID FROM communications"))
                       Assert.Empty(Column("grdLinked", "Company"))
                       Assert.Contains("Kent School District", Column("grdBQUnLinked", "Company"))
                       Assert.Contains("80000042-1104537600", Column("grdQuickBooksUnLinked", "QBLinkID"))
@@ -262,6 +265,7 @@ INSERT INTO transaction_table (trans_id, transaction_date, amount, contact_id, p
                       SelectRow("grdBQUnLinked", "Company", "Kent School District")
                       SelectRow("grdQuickBooksUnLinked", "QBLinkID", "80000042-1104537600")
                       Click("Link")
+                      Assert.Equal("80000042-1104537600", Sql("SELECT QBLinkID FROM communications"))
                       ShowTab("Link")
                       ClickRow("grdLinked", "Company", "Kent School District")
                       Click("UnLink")

@@ -71,7 +71,7 @@ Partial Public Class clsBQQBProcs
                     clsProcs.funExecuteQuery(strMSGQuery)
                     strMSGQuery = "update communications " & _
                                 "SET QBLinkID = '" & grdQuickBooksUnLinked.Selected.Rows(0).Cells("QBLinkID").Text.Trim.Replace("'", "''") & "' " & _
-                                "WHERE address_id = '" & grdBQUnLinked.Selected.Rows(0).Cells("ClientID").Text.Trim.Replace("'", "''") & "' "
+                                "WHERE address_id IN (SELECT address_id FROM address WHERE contact_id = '" & grdBQUnLinked.Selected.Rows(0).Cells("ClientID").Text.Trim.Replace("'", "''") & "' and billing_flag = '1')"
                     clsProcs.funExecuteQuery(strMSGQuery)
 
                     objNew = grdLinked.DisplayLayout.Bands(0).AddNew()

@@ -73,7 +73,7 @@ Partial Public Class clsBQQBProcs
                         strQuery = "UPDATE address SET QBLinkID = '' WHERE contact_id = '" & grdLinked.Selected.Rows(intRowCounter).Cells("ClientID").Text.Trim.Replace("'", "''") & "' and billing_flag = '1';"
                         clsProcs.funExecuteQuery(strQuery)
 
-                        strQuery = "UPDATE communications SET QBLinkID = '' WHERE address_id = '" & grdLinked.Selected.Rows(intRowCounter).Cells("ClientID").Text.Trim.Replace("'", "''") & "';"
+                        strQuery = "UPDATE communications SET QBLinkID = '' WHERE address_id IN (SELECT address_id FROM address WHERE contact_id = '" & grdLinked.Selected.Rows(intRowCounter).Cells("ClientID").Text.Trim.Replace("'", "''") & "' and billing_flag = '1');"
                         clsProcs.funExecuteQuery(strQuery)
 
                         'Add item in BQ But not in QB
