@@ -193,6 +193,15 @@ Public Class Part001SyncTests
         Assert.Equal(file, IO.File.ReadAllBytes(companyFile))
     End Sub
 
+    ' 001's GetDataFromQB as the get commands call it: 0 when the get ran, 2 when it did not (14, which the
+    ' invoice command also passes, names no table).
+    <Fact>
+    Public Sub GetThroughTheModuleTellsSuccessFromFailure()
+        AlriLio.mdlGProc.gs_ConnectString = connect
+        Assert.Equal(0S, AlriLio.mdlGProc.GetDataFromQB(CShort(enTables.enEmployees), "", True, True))
+        Assert.Equal(2S, AlriLio.mdlGProc.GetDataFromQB(14, "", True, True))
+    End Sub
+
     <Fact>
     Public Sub PaymentSentIsAppliedToTheLinkedInvoiceOfItsProject()
         Execute(OfficeRows)

@@ -124,8 +124,9 @@ Module mdlGProc
         MessageBox.Show(lsMessage, gs_AppName, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Function
     ''' <summary>
-    ''' Index follows enTables numbering. Values with no Case, such as 14, make no call. The bridge
-    ''' is shared or created and connected exactly as in SendDataToQB.
+    ''' Returns 0 on success and 2 on a failed connect or a False result. Index follows enTables
+    ''' numbering. Values with no Case, such as 14, make no call and return 2. The bridge is shared
+    ''' or created and connected exactly as in SendDataToQB.
     ''' </summary>
     Friend Function GetDataFromQB(ByVal Index As Short, Optional ByVal PassedID As String = "", Optional ByVal NoMessages As Boolean = False, Optional ByVal pNoProgressBar As Boolean = False) As Short
         Dim objAOQB As CAOQBBridge
@@ -165,7 +166,7 @@ Module mdlGProc
                 'connect to QB
                 If Not objAOQB.ConnectToQB(True) Then
                     objAOQB = Nothing
-                    Exit Function
+                    Return 2
                 End If
             End If
 
@@ -214,6 +215,11 @@ Module mdlGProc
 
             End Select
 
+            If blnSucc Then
+                Return 0
+            Else
+                Return 2
+            End If
 
 
         Finally
@@ -550,16 +556,16 @@ L0:
         objCommand.Parameters.AddWithValue("@ParamName", strParamName)
         ' Concatenating with "" turns both a missing row (Nothing) and a NULL value (DBNull) into
         ' "", so either falls back to strDefaultValue below.
-        strSQL = objCommand.ExecuteScalar & ""
+        strValue = objCommand.ExecuteScalar & ""
         objCommand.Dispose()
         If strConnectClose = True Then cnGlobal.Close()
 
-        strSQL = strSQL.Trim
-        If strSQL = "" Then
+        strValue = strValue.Trim
+        If strValue = "" Then
             gf_GetSettings = strDefaultValue
             Exit Function
         End If
-        gf_GetSettings = strSQL
+        gf_GetSettings = strValue
         Exit Function
 
     End Function
