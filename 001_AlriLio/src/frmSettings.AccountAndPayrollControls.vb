@@ -52,7 +52,7 @@ Partial Public Class frmSettings
                 ' Check if we could parse the line above
                 If Not successful Then
 
-                    Exit Sub
+                    Exit Try
 
                 End If
 
@@ -66,7 +66,7 @@ Partial Public Class frmSettings
 
                 If sStatusCode <> "0" Then
 
-                    Exit Sub
+                    Exit Try
 
                 End If
 
@@ -97,25 +97,25 @@ Partial Public Class frmSettings
                 cmbPayroll.DisplayMember = "Name"
                 cmbPayroll.ValueMember = "Name"
                 cmbPayrollItems1.DisplayMember = "Name"
-                cmbGP1.ValueMember = "Name"
+                cmbPayrollItems1.ValueMember = "Name"
                 cmbPayrollItems2.DisplayMember = "Name"
-                cmbGP1.ValueMember = "Name"
+                cmbPayrollItems2.ValueMember = "Name"
                 cmbPayrollItems3.DisplayMember = "Name"
-                cmbGP1.ValueMember = "Name"
+                cmbPayrollItems3.ValueMember = "Name"
                 cmbPayrollItems4.DisplayMember = "Name"
-                cmbGP1.ValueMember = "Name"
+                cmbPayrollItems4.ValueMember = "Name"
                 cmbPayrollItems5.DisplayMember = "Name"
-                cmbGP1.ValueMember = "Name"
+                cmbPayrollItems5.ValueMember = "Name"
                 cmbPayrollItems6.DisplayMember = "Name"
-                cmbGP1.ValueMember = "Name"
+                cmbPayrollItems6.ValueMember = "Name"
                 cmbPayrollItems7.DisplayMember = "Name"
-                cmbGP1.ValueMember = "Name"
+                cmbPayrollItems7.ValueMember = "Name"
                 cmbPayrollItems9.DisplayMember = "Name"
-                cmbGP1.ValueMember = "Name"
+                cmbPayrollItems9.ValueMember = "Name"
                 cmbPayrollItems10.DisplayMember = "Name"
-                cmbGP1.ValueMember = "Name"
+                cmbPayrollItems10.ValueMember = "Name"
                 cmbPayrollItems11.DisplayMember = "Name"
-                cmbGP1.ValueMember = "Name"
+                cmbPayrollItems11.ValueMember = "Name"
 
                 cmbPayroll.DataSource = dvAccts
                 cmbPayrollItems1.DataSource = dvAccts
@@ -222,11 +222,11 @@ Partial Public Class frmSettings
                 cmbGP1.DisplayMember = "FullName"
                 cmbGP1.ValueMember = "FullName"
                 cmbGP2.DisplayMember = "FullName"
-                cmbGP1.ValueMember = "FullName"
-                cmbGP2.DisplayMember = "FullName"
-                cmbGP1.ValueMember = "FullName"
-                cmbGP2.DisplayMember = "FullName"
-                cmbGP1.ValueMember = "FullName"
+                cmbGP2.ValueMember = "FullName"
+                cmbGP3.DisplayMember = "FullName"
+                cmbGP3.ValueMember = "FullName"
+                cmbGP4.DisplayMember = "FullName"
+                cmbGP4.ValueMember = "FullName"
                 cmbPayrollAcct.DisplayMember = "FullName"
                 cmbPayrollAcct.ValueMember = "FullName"
 
@@ -370,7 +370,7 @@ Partial Public Class frmSettings
 
         Dim bIsDetail As Boolean
 
-        If cmbEmpPayroll.ActiveRow Is Nothing Then
+        If pSender = "cmbEmpPayroll" AndAlso cmbEmpPayroll.ActiveRow Is Nothing Then
             Exit Sub
         End If
 
