@@ -353,6 +353,18 @@ Public Class Part001SettingsTests
         Finally
             screen.Close()
         End Try
+
+        ' A company file read through qbXML (Australian) that has no payroll items still lists its accounts.
+        Dim file As XDocument = XDocument.Load(companyFile)
+        file.Root.Element("Host").Element("Country").Value = "AU"
+        file.Root.Elements("PayrollItemWage").Remove()
+        file.Save(companyFile)
+        screen = New SettingsScreen(connection)
+        Try
+            Assert.Equal(Host("Account", "FullName", True), screen.Rows("cmbGP1", "FullName"))
+        Finally
+            screen.Close()
+        End Try
     End Sub
 
     <Fact>
@@ -360,6 +372,13 @@ Public Class Part001SettingsTests
         Dim customer As String = company.Elements("Customer").First(Function(e) e.Element("Sublevel").Value = "0").Element("Name").Value
         Dim screen As New SettingsScreen(connection)
         Try
+            ' The screen opens on Send, which shows Employees: choosing Employees after a change asks too.
+            screen.Check("chkSkip")
+            screen.SelectNode("Employees", asks:=True)
+            Assert.Equal("Do you want to save changes?", screen.Answer("Yes"))
+            Assert.Equal("1", Setting("QBSEND__Employees_chkSkip"))
+            Assert.True(screen.Checked("chkSkip"))
+
             screen.SelectNode("Clients")
             screen.Check("optFilter1b")
             screen.SetValue("cmbFilter1a", "c0000000-0000-0000-0000-000000000001")
@@ -481,6 +500,14 @@ Public Class Part001SettingsTests
         Finally
             screen.Close()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ASettingThatCannotBeReadGivesItsDefault()
+        ' A database without the settings table.
+        AlriLio.mdlGProc.cnGlobal.Close()
+        AlriLio.mdlGProc.g_strConnectString = "Provider=SAOLEDB.11;UID=dba;Pwd=sql;ENG=office;DBF=" & Path.Combine(NewFolder(), "empty.db")
+        Assert.Equal("7", AlriLio.mdlGProc.gf_GetSettings("QB", "Sync", "7"))
     End Sub
 
     <Fact>

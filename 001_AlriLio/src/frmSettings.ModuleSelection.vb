@@ -18,9 +18,8 @@ Partial Public Class frmSettings
     Private Sub LstModulesClick(ByVal pKey As String)
         Dim li_Result As Integer
 
-        ' The aliases are mapped before the comparison and before fs_CurrentItem is stored. "Send"
-        ' and "Employees" therefore count as one item, as do "Get" and "Employees(QB)", and they
-        ' never trigger the save prompt against each other.
+        ' The aliases are mapped before fs_CurrentItem is stored. "Send" and "Employees" therefore
+        ' count as one item, as do "Get" and "Employees(QB)", and are saved under one name.
         If pKey = "Send" Then pKey = "Employees"
         If pKey = "Get" Then pKey = "Employees(QB)"
 
@@ -32,7 +31,7 @@ Partial Public Class frmSettings
         fs_CurrentItem = pKey
 
         'Confirms values to be saved.
-        If (fs_CurrentItem <> fs_LastTableName) And fb_DataHasChanged Then
+        If fb_DataHasChanged Then
             li_Result = MsgBox("Do you want to save changes?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Save Data")
             ' Any answer but Yes skips the save, and the flag is still cleared at the end of this
             ' method.
